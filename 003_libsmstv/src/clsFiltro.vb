@@ -1,0 +1,92 @@
+''' <summary>
+''' Wraps one row of filtros; saving goes through the clsBBDD that loaded the row.
+''' </summary>
+Public Class Filtro
+    Private vdr As DataRow
+    Private EsNuevo As Boolean
+    ''' <summary>
+    ''' With no match, a blank row is prepared and added to the table only on update. With several
+    ''' matches or a failed query, DR stays Nothing.
+    ''' </summary>
+    Public Sub New(ByVal id As Long)
+        Dim db As New clsBBDD
+        Dim ds As DataSet = db.Consulta("select * from filtros where idfiltro=" & id)
+        If ds Is Nothing Then Exit Sub
+        If ds.Tables(0).Rows.Count = 1 Then
+            vdr = ds.Tables(0).Rows(0)
+        ElseIf ds.Tables(0).Rows.Count = 0 Then
+            vdr = ds.Tables(0).NewRow
+            EsNuevo = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Row from an existing query; EsNuevo stays False, so update only saves changes.
+    ''' </summary>
+    Public Sub New(ByVal dr As DataRow)
+        vdr = dr
+    End Sub
+
+    Public ReadOnly Property DR() As DataRow
+        Get
+            Return vdr
+        End Get
+    End Property
+
+    Public Sub update()
+        If EsNuevo Then vdr.Table.DataSet.Tables(0).Rows.Add(vdr)
+        ' Requires the row's DataSet to be a dataset2 filled by clsBBDD.
+        CType(vdr.Table.DataSet, dataset2).DB.Actualizar()
+    End Sub
+
+    Public Sub delete()
+        Dim ds As dataset2 = vdr.Table.DataSet
+        ' Marks the row deleted; Actualizar sends the removal.
+        vdr.Delete()
+        ds.DB.Actualizar()
+    End Sub
+
+End Class
+
+''' <summary>
+''' Loads every filter row; the collection stays empty if the query fails.
+''' </summary>
+Public Class Filtros
+    Inherits CollectionBase
+    Public Sub New()
+        Dim db As New clsBBDD
+        Dim ds As DataSet = db.Consulta("select * from filtros")
+        If ds Is Nothing Then Exit Sub
+        For Each fil As DataRow In ds.Tables(0).Rows
+            Dim ob As New Filtro(fil)
+            Add(ob)
+        Next
+
+    End Sub
+
+    Public Function Add(ByVal objalarma As Filtro) As Integer
+        Return List.Add(objalarma)
+    End Function
+
+    Public Function Contains(ByVal objalarma As Filtro) As Boolean
+        Return List.Contains(objalarma)
+    End Function
+
+    Public Sub Insert(ByVal index As Integer, ByVal objalarma As Filtro)
+        List.Insert(index, objalarma)
+    End Sub
+
+    Default Public Property Item(ByVal index As Integer) As Filtro
+        Get
+            Return CType(List.Item(index), Filtro)
+        End Get
+        Set(ByVal Value As Filtro)
+            List.Item(index) = Value
+        End Set
+    End Property
+
+    Public Sub Remove(ByVal objalarma As Filtro)
+        List.Remove(objalarma)
+    End Sub
+
+End Class

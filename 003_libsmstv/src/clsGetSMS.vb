@@ -1,0 +1,81 @@
+Public Class clsGetSMS
+    Dim x As clsHTTP
+
+    Sub New()
+        x = New clsHTTP()
+    End Sub
+
+    Function getSMS(ByVal user As String, ByVal pass As String, ByVal clave As String, ByVal lastMesagge As Long, ByVal nMensajes As Long, ByVal iniciarmensajes As String) As Mensajes
+        Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
+        Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
+                    "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
+        postparam = postparam & "&ver=" & Mid(iniciarmensajes, 1, 1)
+        Dim contenido As String
+        Dim res As clsHTTP.TResultado = x.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
+        contenido = res.ContenidoWeb
+
+        If res.fallo = True Then 'connect erroor
+            Return Nothing
+        End If
+
+        contenido = contenido.Replace(vbLf, "")
+        Dim cols() As String
+
+        cols = Split(contenido, "<\MEN>")
+        Dim m As Mensajes = New Mensajes
+        For Each sms As String In cols
+            Dim fff() As String = Split(sms, "<\CAMP>")
+            If fff.Length > 4 Then
+                Dim mm As Mensaje = New Mensaje()
+                mm.codigo = fff(1)
+                mm.movil = fff(2)
+                mm.mensaje = fff(3)
+                mm.fecha = fff(4)
+                m.Add(mm)
+            End If
+        Next
+
+        Return m
+
+    End Function
+
+    Public Enum TError
+        Ok = 0
+        Connect = 1
+        Auth = 2
+        Tag = 3
+    End Enum
+
+    Function VerifyCredential(ByVal user As String, ByVal pass As String, ByVal clave As String, ByVal lastMesagge As Long, ByVal nMensajes As Long) As TError
+
+        Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
+        Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
+                    "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
+        Dim contenido As String
+
+        Try
+            Dim res As clsHTTP.TResultado = x.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
+            contenido = res.ContenidoWeb
+            If res.fallo = True Then
+                Return TError.Connect
+            End If
+        Catch
+            Return TError.Connect
+        End Try
+
+        contenido = Trim(contenido).Replace(vbCrLf, "")
+
+        x = Nothing
+        If contenido = "ERROR:1" Then
+            Return TError.Connect
+        ElseIf contenido = "ERROR:2" Then
+            Return TError.Auth
+        ElseIf contenido = "ERROR:3" Then
+            Return TError.Tag
+        End If
+
+        Return TError.Ok
+
+    End Function
+
+End Class
