@@ -14,7 +14,7 @@ Public Class UtilAccess
 
         ' Open connections are closed first, because Jet cannot compact a database that is
         ' still in use.
-        For Each conexion As OleDbConnection In conexiones
+        For Each conexion As OleDbConnection In Conexiones.conexiones
             Try
                 conexion.Close()
                 conexion = Nothing
