@@ -1,6 +1,6 @@
 ' Stand-in for dcXMLSend, the operator's COM component that sends SMS through its gateway. Only
 ' the members clsSendSMS uses: the messages are posted as SendParam + the XML below to URL, and
-' the reply fills RXAutentificacion. stubs/gateway is a server that answers it.
+' the reply fills RXAutentificacion and RXMensajes. stubs/gateway is a server that answers it.
 '   request: <SMS usuario clave app remitente fecha enviar="0|1"><MENSAJE id movil>text</MENSAJE>...</SMS>
 '   reply:   <RESPUESTA resultado="1|0" saldo movil comentario><MENSAJE id movil enviado="1|0"/>...</RESPUESTA>
 Imports System.Collections.Generic
@@ -18,6 +18,8 @@ Namespace Global.dcXMLSend
         Public App As String = ""
         Public ReadOnly XMLMensajes As New XMLMensajes
         Public RXAutentificacion As New RXAutentificacion
+        ''' <summary>The messages of the last post that the gateway sent.</summary>
+        Public RXMensajes As New XMLMensajes
 
         ''' <summary>
         ''' Posts the queued messages and empties the queue. With enviar False the gateway only
@@ -43,6 +45,7 @@ Namespace Global.dcXMLSend
             Next
             XMLMensajes.Clear()
             RXAutentificacion = New RXAutentificacion
+            RXMensajes = New XMLMensajes
             Try
                 Using web As New WebClient()
                     web.Encoding = System.Text.Encoding.UTF8
@@ -54,6 +57,9 @@ Namespace Global.dcXMLSend
                     RXAutentificacion.Saldo = r.GetAttribute("saldo")
                     RXAutentificacion.Movil = r.GetAttribute("movil")
                     RXAutentificacion.Comentario = r.GetAttribute("comentario")
+                    For Each m As XmlElement In r.GetElementsByTagName("MENSAJE")
+                        If m.GetAttribute("enviado") = "1" Then RXMensajes.Add(m.GetAttribute("id"), m.GetAttribute("movil"), "")
+                    Next
                 End Using
             Catch ex As Exception
                 RXAutentificacion.Resultado = "0"

@@ -134,6 +134,7 @@ Partial Class frmMain
         '
         'TabPage6
         '
+        Me.TabPage6.Controls.Add(Me.UsrRemitente1)
         Me.TabPage6.Location = New System.Drawing.Point(4, 25)
         Me.TabPage6.Name = "TabPage6"
         Me.TabPage6.Size = New System.Drawing.Size(720, 531)
@@ -143,6 +144,7 @@ Partial Class frmMain
         '
         'TabPage4
         '
+        Me.TabPage4.Controls.Add(Me.usrListaNegra1)
         Me.TabPage4.Location = New System.Drawing.Point(4, 25)
         Me.TabPage4.Name = "TabPage4"
         Me.TabPage4.Size = New System.Drawing.Size(720, 531)
@@ -153,7 +155,6 @@ Partial Class frmMain
         'Panel2
         '
         Me.Panel2.BackColor = System.Drawing.Color.White
-        Me.Panel2.Controls.Add(Me.UsrRemitente1)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel2.Location = New System.Drawing.Point(146, 27)
         Me.Panel2.Name = "Panel2"

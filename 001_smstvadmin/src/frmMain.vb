@@ -153,7 +153,7 @@ Public Class frmMain
         ToolBarButton3.Enabled = ListView1.SelectedItems.Count = 1
         ToolBarButton4.Enabled = ListView1.SelectedItems.Count = 1
         If ListView1.SelectedItems.Count = 1 Then
-            Dim w As New libsmstv.Ventana(ListView1.SelectedItems(0).Tag)
+            Dim w As New libsmstv.Ventana(CLng(ListView1.SelectedItems(0).Tag))
             ' Image 4 is the deactivate icon and image 3 the activate icon. 3 is also the designer
             ' default.
             ToolBarButton4.ImageIndex = IIf(w.DR("MostrarTextos"), 4, 3)
@@ -193,7 +193,7 @@ Public Class frmMain
                 Dim w As libsmstv.Ventana
                 Dim db As New libsmstv.clsBBDD
                 For Each item In ListView1.SelectedItems
-                    w = New libsmstv.Ventana(item.Tag)
+                    w = New libsmstv.Ventana(CLng(item.Tag))
                     w.delete()
 
                     ' After the window row is removed, its rows in the four dependent tables are
@@ -238,7 +238,7 @@ Public Class frmMain
                 loadperfiles()
             Case "4"
                 Me.Cursor = Cursors.WaitCursor
-                Dim w As New libsmstv.Ventana(ListView1.SelectedItems(0).Tag)
+                Dim w As New libsmstv.Ventana(CLng(ListView1.SelectedItems(0).Tag))
                 w.DR("MostrarTextos") = Not w.DR("MostrarTextos")
                 w.update()
                 Me.Cursor = Cursors.Default

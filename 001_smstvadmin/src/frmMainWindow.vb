@@ -109,7 +109,7 @@ Public Class frmMainWindow
                 txtPassWord.Text = ""
             Else
 
-                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.Des_Provider)
+                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.DES)
                 txtPassWord.Text = cr.Decrypt((s.DR("PassSMS")), "5W5tV")
             End If
             txtWordClave.Text = s.DR("TagSMS")
@@ -217,7 +217,7 @@ Public Class frmMainWindow
         If txtWordClave.Text = "" Then
             c.Write("pass", "")
         Else
-            Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.Des_Provider)
+            Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.DES)
             c.Write("pass", cr.Encrypt(txtWordClave.Text, "5W5tV6"))
             cr = Nothing
         End If
@@ -232,7 +232,7 @@ Public Class frmMainWindow
             If txtPassWord.Text.Trim = "" Then
                 s.DR("PassSMS") = ""
             Else
-                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.Des_Provider)
+                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.DES)
                 s.DR("PassSMS") = cr.Encrypt((txtPassWord.Text), "5W5tV")
             End If
             s.DR("MostrarTextos") = CheckBox1.Checked
@@ -376,13 +376,13 @@ Public Class frmMainWindow
         Dim sms As New clsGetSMS
         Dim auth As clsGetSMS.TError = sms.VerifyCredential(Me.txtUserName.Text, Me.txtPassWord.Text, Me.txtWordClave.Text, 0, 1)
         Select Case auth
-            Case clsGetSMS.TError.Ninguno
+            Case clsGetSMS.TError.Ok
                 MsgBox("Conexion a la plataforma SMS correcta.", MsgBoxStyle.Information, "Verificacion correcta")
-            Case clsGetSMS.TError.AccessError
+            Case clsGetSMS.TError.Auth
                 MsgBox("Error, nombre de usuario o contraseña incorrecta.", MsgBoxStyle.Critical, "Verificacion incorrecta")
-            Case clsGetSMS.TError.ConnectError
+            Case clsGetSMS.TError.Connect
                 MsgBox("Error, producido en la conexion.", MsgBoxStyle.Critical, "Verificacion incorrecta")
-            Case clsGetSMS.TError.CredentialError
+            Case clsGetSMS.TError.Tag
                 MsgBox("Error, palabra clave no encontrada.", MsgBoxStyle.Critical, "Verificacion incorrecta")
         End Select
         sms = Nothing
@@ -397,7 +397,7 @@ Public Class frmMainWindow
             If Me.txtPassAccess.Text = "" Then
                 c.Write("passbd", "")
             Else
-                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.Des_Provider)
+                Dim cr As New libsmstv.clsCrypt(clsCrypt.Providers.DES)
                 c.Write("passbd", cr.Encrypt(Me.txtPassAccess.Text, "5W5tV6"))
                 cr = Nothing
             End If

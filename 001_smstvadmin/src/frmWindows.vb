@@ -399,11 +399,11 @@ Public Class frmWindows
         Select Case obj.VerifyCredential(Me.txtUserName.Text, Me.txtPassWord.Text, Me.txtWordClave.Text, 0, 1)
             Case clsGetSMS.TError.OK
                 MsgBox("Conexion a la plataforma SMS correcta.", MsgBoxStyle.Information, "Verificacion correcta")
-            Case clsGetSMS.TError.UserPassIncorrect
+            Case clsGetSMS.TError.Auth
                 MsgBox("Error, nombre de usuario o contraseña incorrecta.", MsgBoxStyle.Critical, "Verificacion incorrecta")
-            Case clsGetSMS.TError.SocketError
+            Case clsGetSMS.TError.Connect
                 MsgBox("Error, producido en la conexion.", MsgBoxStyle.Critical, "Verificacion incorrecta")
-            Case clsGetSMS.TError.ClaveNotFound
+            Case clsGetSMS.TError.Tag
                 MsgBox("Error, palabra clave no encontrada.", MsgBoxStyle.Critical, "Verificacion incorrecta")
         End Select
         obj = Nothing

@@ -77,7 +77,7 @@ Public Class usrGancho
         Dim g As Gancho
         For Each it In ListView1.SelectedItems
             '#Eliminar
-            g = New Gancho(it.Tag)
+            g = New Gancho(CLng(it.Tag))
             ' Each selected message is deleted before its row is taken off the list.
             g.delete()
             ListView1.Items.Remove(it)

@@ -83,7 +83,7 @@ Public Class usrMultimedia
         If MsgBox(s & vbCrLf & "¿Desea continuar?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
 
         For Each i In Me.ListView1.SelectedItems
-            u = New Multimedia(i.Tag)
+            u = New Multimedia(CLng(i.Tag))
             u.delete()
             Me.ListView1.Items.Remove(i)
         Next

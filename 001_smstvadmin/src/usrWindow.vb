@@ -424,13 +424,13 @@ Public Class usrWindow
         With New clsGetSMS
             ' Only the four listed results show a message; any other result shows nothing.
             Select Case .VerifyCredential(Me.txtUserName.Text, Me.txtPassWord.Text, Me.txtWordClave.Text, 0, 1)
-                Case clsGetSMS.TError.ningunoerror
+                Case clsGetSMS.TError.Ok
                     MsgBox("Conexion a la plataforma SMS correcta.", MsgBoxStyle.Information, "Verificacion correcta")
-                Case clsGetSMS.TError.errorpassword
+                Case clsGetSMS.TError.Auth
                     MsgBox("Error, nombre de usuario o contraseña incorrecta.", vbCritical, "Verificacion incorrecta")
-                Case clsGetSMS.TError.errorplataforma
+                Case clsGetSMS.TError.Connect
                     MsgBox("Error, producido en la conexion.", vbCritical, "Verificacion incorrecta")
-                Case clsGetSMS.TError.errorClave
+                Case clsGetSMS.TError.Tag
                     MsgBox("Error, palabra clave no encontrada.", vbCritical, "Verificacion incorrecta")
             End Select
         End With
@@ -553,8 +553,8 @@ Public Class usrWindow
         If passRemp = "" Then
             passRem = ""
         Else
-            With New clsCrypt(clsCrypt.Providers.RijndaelProvider)
-                passRem = .Decrypt(passRemp, "<REMITENTE_PASS_KEY>")
+            With New clsCrypt(clsCrypt.Providers.TripleDES)
+                passRem = .Decrypt(passRemp, "<clave-remitente>")
             End With
         End If
         Dim ValorRemitente As String = getClaveValor("RemitenteRem")

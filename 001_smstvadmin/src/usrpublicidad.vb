@@ -87,7 +87,7 @@ Public Class usrpublicidad
             Dim it As ListViewItem
             Dim publicidad As libsmstv.publicidad
             For Each it In ListView1.SelectedItems
-                publicidad = New libsmstv.publicidad(it.Tag)
+                publicidad = New libsmstv.publicidad(CLng(it.Tag))
                 publicidad.delete()
                 ListView1.Items.Remove(it)
             Next

@@ -49,6 +49,30 @@ Public Class clsSendSMS
         End If
     End Function
 
+    ''' <summary>
+    ''' Sends texto from remitente to each number of moviles in one post, and returns the numbers
+    ''' the gateway sent; LastSaldo then holds the credit left. A refused account sends nothing.
+    ''' </summary>
+    Public Function Send(ByVal remitente As String, ByVal moviles As Collection, ByVal texto As String) As Collection
+        Dim enviados As New Collection
+        Dim i As Integer = 0
+        For Each movil As String In moviles
+            i += 1
+            sms.XMLMensajes.Add(CStr(i), movil, texto)
+        Next
+        sms.SendXML(remitente, "", True)
+        If sms.RXAutentificacion.Resultado = "1" Then
+            _lastsaldo = CLng(sms.RXAutentificacion.Saldo)
+            For Each m As dcXMLSend.XMLMensaje In sms.RXMensajes
+                enviados.Add(m.Movil)
+            Next
+        Else
+            _autenticado.EstaAutenticado = False
+            _autenticado.Mensaje = sms.RXAutentificacion.Comentario
+        End If
+        Return enviados
+    End Function
+
     Public Structure TAuth
         Public EstaAutenticado As Boolean
         Public Mensaje As String
