@@ -29,7 +29,7 @@ Module ModMain
             ChangePass("")
         Else
             crypt = New libsmstv.clsCrypt(libsmstv.clsCrypt.Providers.TripleDES)
-            ChangePass(crypt.Decrypt(c.Read("passbd"), "<crypt-key>"))
+            ChangePass(crypt.Decrypt(c.Read("passbd"), "<clave-passbd>"))
             crypt = Nothing
         End If
         c = Nothing

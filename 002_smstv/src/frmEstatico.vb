@@ -663,9 +663,9 @@ Public Class frmEstatico
         If Window.DR.Item("PassSMS") = "" Then
             Configuracion.PassSMS = ""
         Else
-            Dim crypt As New clsCrypt(clsCrypt.Providers.Desktop)
+            Dim crypt As New clsCrypt(clsCrypt.Providers.RijndaelProvider)
             ' PassSMS is stored encrypted. An empty value stays empty and is not decrypted.
-            Configuracion.PassSMS = crypt.Decrypt(Window.DR.Item("PassSMS"), "CLAVE_CIFRADO_PLACEHOLDER")
+            Configuracion.PassSMS = crypt.Decrypt(Window.DR.Item("PassSMS"), "<PASS_SMS_KEY>")
         End If
 
         Configuracion.TagSMS = Window.DR.Item("TagSMS")

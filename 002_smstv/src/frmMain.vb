@@ -93,8 +93,8 @@ Public Class frmMain
         If Window.DR.Item("PassSMS") = "" Then
             Configuracion.PassSMS = ""
         Else
-            Dim c As New clsCrypt(clsCrypt.Providers.GoLdmaN)
-            Configuracion.PassSMS = c.Decrypt(Window.DR.Item("PassSMS"), "CLAVE_CIFRADO_PLACEHOLDER")
+            Dim c As New clsCrypt(clsCrypt.Providers.RijndaelProvider)
+            Configuracion.PassSMS = c.Decrypt(Window.DR.Item("PassSMS"), "<PASS_SMS_KEY>")
         End If
 
         Configuracion.TagSMS = Window.DR.Item("TagSMS")

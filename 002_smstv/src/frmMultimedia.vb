@@ -3,6 +3,7 @@ Public Class frmMultimedia
     Sub cargar(ByVal win As Long, ByVal width As Integer, ByVal height As Integer, ByVal time As Byte)
         Me.TopMost = True
         UsrVisorMultimedia1.Height = height
+        UsrVisorMultimedia1._idWindow = win
         ' The viewer starts playback using this per-image display time.
         UsrVisorMultimedia1.Cargar(time)
     End Sub

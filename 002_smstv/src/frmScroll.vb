@@ -601,8 +601,8 @@ Public Class frmScroll
         If Window.DR("PassSMS") = "" Then
             Configuracion.PassSMS = ""
         Else
-            Dim crypt = New clsCrypt(clsCrypt.Providers.TripleDES)
-            Configuracion.PassSMS = crypt.Decrypt(Window.DR("PassSMS"), "ENCRYPTION_KEY_PLACEHOLDER")
+            Dim crypt = New clsCrypt(clsCrypt.Providers.RijndaelProvider)
+            Configuracion.PassSMS = crypt.Decrypt(Window.DR("PassSMS"), "<PASS_SMS_KEY>")
         End If
 
         Configuracion.TagSMS = Window.DR("TagSMS")
