@@ -1,7 +1,7 @@
 Imports System.IO
 Imports libsmstv
 
-<NonParallelizable>
+<NonParallelizable, Order(1)>
 Public Class LibraryTests
     <SetUp> Public Sub Setup()
         TestDb.Fresh()
@@ -30,7 +30,7 @@ Public Class LibraryTests
     <Test> Public Sub PasswordIsCheckedAndChanged()
         Dim u As New UtilAccess
         Assert.AreEqual(0, u.esContraseña(""))
-        TestDb.AnswerDialogs(Sub() Assert.IsTrue(u.ChangePassWord("s3cret")))
+        TestDb.Answering(Sub() Assert.IsTrue(u.ChangePassWord("s3cret")))
         Assert.AreEqual(5, u.esContraseña("wrong"))
         Assert.AreEqual(5, u.esContraseña(""))
         Assert.AreEqual(0, u.esContraseña("s3cret"))

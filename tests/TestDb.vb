@@ -25,14 +25,31 @@ Public Module TestDb
     End Function
 
     ''' <summary>
-    ''' Runs action and closes each message box it opens, as a user pressing its button.
+    ''' Runs action and answers each modal dialog it opens, as a user would, with the next answer:
+    ''' typed into the dialog's text box and accepted, or else the button of that name pressed (the
+    ''' first button when the answers have run out). Returns the texts the dialogs showed.
     ''' </summary>
-    Public Sub AnswerDialogs(ByVal action As Action)
-        Dim t As New Timer With {.Interval = 200}
+    Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim shown As New List(Of String)
+        Dim answered As New List(Of Form)
+        Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   f.Close()
-                               Next
+                               Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If f Is Nothing OrElse answered.Contains(f) Then Return
+                               answered.Add(f)
+                               shown.Add(f.Text)
+                               Dim answer As String = If(pending.Count > 0, pending.Dequeue(), Nothing)
+                               Dim buttons = f.Controls.OfType(Of Button).ToList()
+                               Dim box As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                               If box IsNot Nothing AndAlso answer IsNot Nothing Then
+                                   box.Text = answer
+                                   Pulsar(f, If(CType(f.AcceptButton, Button), buttons.First(Function(b) b.Text = "OK")))
+                               Else
+                                   Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
+                                   If b Is Nothing Then b = buttons.First()
+                                   Pulsar(f, b)
+                               End If
                            End Sub
         t.Start()
         Try
@@ -40,5 +57,14 @@ Public Module TestDb
         Finally
             t.Dispose()
         End Try
+        Return shown
+    End Function
+
+    ''' <summary>
+    ''' Clicks b as the mouse does (PerformClick does nothing on a button that can't take focus yet),
+    ''' once the timer's tick has returned, so that the timer goes on answering the dialogs it opens.
+    ''' </summary>
+    Private Sub Pulsar(ByVal f As Form, ByVal b As Button)
+        f.BeginInvoke(New Action(Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b, New Object() {EventArgs.Empty})))
     End Sub
 End Module
