@@ -15,9 +15,18 @@ Public Class AdminTests
         Return f
     End Function
 
-    Private Shared Sub Boton(ByVal f As frmMain, ByVal b As ToolBarButton, ByVal ParamArray answers() As String)
+    Friend Shared Sub Boton(ByVal f As frmMain, ByVal b As ToolBarButton, ByVal ParamArray answers() As String)
         TestDb.Answering(Sub() GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(b)}), answers)
     End Sub
+
+    ''' <summary>Creates the profile Bar and opens it in the editor, as the toolbar does.</summary>
+    Friend Shared Function Editor(ByVal f As frmMain) As usrWindow
+        f.TabControl1.SelectedTab = f.TabPage3
+        Boton(f, f.ToolBarButton1, "Bar")
+        f.ListView1.Items(0).Selected = True
+        Boton(f, f.ToolBarButton3)
+        Return CType(f.Panel2.Controls(0), usrWindow)
+    End Function
 
     <Test> Public Sub StartOnProtectedDatabaseRefusesWrongPassword()
         TestDb.Answering(Sub() Call New UtilAccess().ChangePassWord("s3cret"))

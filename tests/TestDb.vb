@@ -24,10 +24,31 @@ Public Module TestDb
         Return file
     End Function
 
+    Private servidor As Global.gateway.Servidor
+    Public ReadOnly GatewayFolder As String = Path.Combine(Folder, "gateway")
+
+    ''' <summary>
+    ''' Starts the gateway stand-in (once) with these lines as its accounts and an empty inbox and
+    ''' record, and points the programs' config.ini at it.
+    ''' </summary>
+    Public Sub Gateway(ByVal ParamArray cuentas() As String)
+        If Directory.Exists(GatewayFolder) Then Directory.Delete(GatewayFolder, True)
+        If servidor Is Nothing Then
+            servidor = New Global.gateway.Servidor(GatewayFolder, 18888)
+            servidor.Start()
+        End If
+        Directory.CreateDirectory(GatewayFolder)
+        IO.File.WriteAllLines(Path.Combine(GatewayFolder, "cuentas.txt"), cuentas)
+        IO.File.WriteAllText(Path.Combine(GatewayFolder, "entrada.txt"), "")
+        IO.File.WriteAllText(Path.Combine(GatewayFolder, "enviados.txt"), "")
+        IO.File.AppendAllText(Path.Combine(Application.StartupPath, "config.ini"), "urlgetsms" & vbTab & "http://127.0.0.1:18888/telapp/menvixml2.php" & vbCrLf & "urlsendsms" & vbTab & "http://127.0.0.1:18888/servlet/melbetoMessage.servlet.Servlet" & vbCrLf)
+    End Sub
+
     ''' <summary>
     ''' Runs action and answers each modal dialog it opens, as a user would, with the next answer:
     ''' typed into the dialog's text box and accepted, or else the button of that name pressed (the
-    ''' first button when the answers have run out). Returns the texts the dialogs showed.
+    ''' first button when the answers have run out).
+    ''' Returns each dialog's title, and a message box's text after a line feed.
     ''' </summary>
     Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim pending As New Queue(Of String)(answers)
@@ -38,7 +59,8 @@ Public Module TestDb
                                Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                If f Is Nothing OrElse answered.Contains(f) Then Return
                                answered.Add(f)
-                               shown.Add(f.Text)
+                               Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                               shown.Add(f.Text & If(texto Is Nothing, "", vbLf & CStr(texto.GetValue(f))))
                                Dim answer As String = If(pending.Count > 0, pending.Dequeue(), Nothing)
                                Dim buttons = f.Controls.OfType(Of Button).ToList()
                                Dim box As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault()

@@ -7,6 +7,8 @@ Public Class clsGetSMS
 
     Function getSMS(ByVal user As String, ByVal pass As String, ByVal clave As String, ByVal lastMesagge As Long, ByVal nMensajes As Long, ByVal iniciarmensajes As String) As Mensajes
         Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
+        Dim conf As New clsConfig
+        If conf.Read("urlgetsms") <> "" Then url = conf.Read("urlgetsms")
         Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
                     "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
         postparam = postparam & "&ver=" & Mid(iniciarmensajes, 1, 1)
@@ -49,6 +51,8 @@ Public Class clsGetSMS
     Function VerifyCredential(ByVal user As String, ByVal pass As String, ByVal clave As String, ByVal lastMesagge As Long, ByVal nMensajes As Long) As TError
 
         Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
+        Dim conf As New clsConfig
+        If conf.Read("urlgetsms") <> "" Then url = conf.Read("urlgetsms")
         Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
                     "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
         Dim contenido As String

@@ -21,6 +21,8 @@ Public Class clsSendSMS
         sms.Usuario = user
         sms.Clave = pass
         sms.URL = "http://premium.smsgateway.example/servlet/melbetoMessage.servlet.Servlet"
+        Dim conf As New clsConfig
+        If conf.Read("urlsendsms") <> "" Then sms.URL = conf.Read("urlsendsms")
         sms.SendParam = "xml="
         sms.EnviarTodo = False
         sms.App = System.Windows.Forms.Application.ProductName & " v" & System.Windows.Forms.Application.ProductVersion.Split("."c)(0) & "." & System.Windows.Forms.Application.ProductVersion.Split("."c)(1)
