@@ -72,4 +72,28 @@ Public Class GatewayTests
         Assert.AreEqual("2", w.usrHistorico1.UsrListView1.Items.Cast(Of ListViewItem).Single().SubItems(1).Text)
         f.Close()
     End Sub
+
+    <Test> Public Sub MassSendReachesEveryNumberButBlacklistedOnes()
+        Dim f = AdminTests.Abrir()
+        f.UsrRemitente1.Usuario = "demo"
+        f.UsrRemitente1.Password = "demo1"
+        TestDb.Answering(Sub() f.btnAplicar.PerformClick())
+        Dim w = AdminTests.Editor(f)
+        For Each movil In {"600111222", "600333444", "600111222", "600999000"}
+            Dim m As New clsMensajeServer(0)
+            m.DR("idwindow") = w.idWindow : m.DR("movil") = movil : m.DR("mensaje") = "hola" : m.DR("fecha") = Now
+            m.update()
+        Next
+        Dim negro As New ListaNegra("600999000")
+        negro.DR("movil") = "600999000"
+        negro.update()
+        w.TabControl1.SelectedTab = w.TabPage8
+        w.UsrSendSMS1.txtMensaje.Text = "Esta noche, concierto"
+        Dim shown = TestDb.Answering(Sub() w.UsrSendSMS1.btnEnviar.PerformClick(), "Yes", "OK")
+        StringAssert.EndsWith("Se han enviado 2 mensajes." & vbCrLf & "Saldo actual 8 credito/s.", shown.Last)
+        Dim enviados = File.ReadAllLines(Path.Combine(TestDb.GatewayFolder, "enviados.txt")).Select(Function(l) l.Split(vbTab)(3))
+        CollectionAssert.AreEquivalent({"600111222", "600333444"}, enviados)
+        Assert.AreEqual(2, New clsBBDD().Consulta("select * from respuestasmovil").Tables(0).Rows.Count)
+        f.Close()
+    End Sub
 End Class

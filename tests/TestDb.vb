@@ -46,9 +46,9 @@ Public Module TestDb
 
     ''' <summary>
     ''' Runs action and answers each modal dialog it opens, as a user would, with the next answer:
-    ''' typed into the dialog's text box and accepted, or else the button of that name pressed (the
-    ''' first button when the answers have run out).
-    ''' Returns each dialog's title, and a message box's text after a line feed.
+    ''' typed into the dialog's text box (a file dialog's file name) and accepted, or else the button
+    ''' of that name pressed (the first button when the answers have run out). Returns each
+    ''' dialog's title, and a message box's text after a line feed.
     ''' </summary>
     Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim pending As New Queue(Of String)(answers)
@@ -63,10 +63,12 @@ Public Module TestDb
                                shown.Add(f.Text & If(texto Is Nothing, "", vbLf & CStr(texto.GetValue(f))))
                                Dim answer As String = If(pending.Count > 0, pending.Dequeue(), Nothing)
                                Dim buttons = f.Controls.OfType(Of Button).ToList()
-                               Dim box As TextBox = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                               ' A file dialog takes the answer in its file name box.
+                               Dim box As Control = f.Controls.OfType(Of TextBox).FirstOrDefault()
+                               If box Is Nothing Then box = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                                If box IsNot Nothing AndAlso answer IsNot Nothing Then
                                    box.Text = answer
-                                   Pulsar(f, If(CType(f.AcceptButton, Button), buttons.First(Function(b) b.Text = "OK")))
+                                   Pulsar(f, If(CType(f.AcceptButton, Button), buttons.First(Function(b) b.Text = "OK" OrElse b.Text = "Open")))
                                Else
                                    Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
                                    If b Is Nothing Then b = buttons.First()

@@ -47,6 +47,7 @@ Partial Class fmrGancho
         Me.btnCancelar.Size = New System.Drawing.Size(75, 24)
         Me.btnCancelar.TabIndex = 3
         Me.btnCancelar.Text = "&Cancelar"
+        Me.AcceptButton = Me.btnAceptar
         Me.CancelButton = Me.btnCancelar
         Me.ClientSize = New System.Drawing.Size(356, 166)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.txtMensaje, Me.Label2, Me.numDelay, Me.btnAceptar, Me.btnCancelar})

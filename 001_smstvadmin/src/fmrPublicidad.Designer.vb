@@ -55,6 +55,7 @@ Partial Class fmrPublicidad
         Me.btnCancelar.TabIndex = 4
         Me.btnCancelar.Text = "&Cancelar"
         Me.OpenFileDialog1.Filter = "Imágenes|*.jpg;*.jpeg;*.gif;*.png;*.bmp|Todos|*.*"
+        Me.AcceptButton = Me.btnAceptar
         Me.CancelButton = Me.btnCancelar
         Me.ClientSize = New System.Drawing.Size(356, 126)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Label1, Me.txtImagen, Me.btnImagen, Me.Label2, Me.numDelay, Me.btnAceptar, Me.btnCancelar})
