@@ -1,0 +1,176 @@
+Imports System.IO
+Imports System.Reflection
+Imports libsmstv
+Imports smstv_admin
+
+' The display program's presenters, each opened as ModMain.abrir opens it on a profile set up in
+' the admin, with SMS waiting in the gateway stand-in's inbox.
+<NonParallelizable, Order(2)>
+Public Class DisplayTests
+    Private Const Privado As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    <SetUp> Public Sub Setup()
+        TestDb.Fresh()
+        TestDb.Gateway("demo" & vbTab & "demo1" & vbTab & "TVSHOW" & vbTab & "10" & vbTab & "600999888")
+        For Each sms In {"0034600111222" & vbTab & "Quiero una cerveza", "0034600999000" & vbTab & "Mensaje de un movil vetado"}
+            File.AppendAllText(Path.Combine(TestDb.GatewayFolder, "entrada.txt"), "TVSHOW" & vbTab & sms.Replace(vbTab, vbTab & Now.ToString("yyyy-MM-dd HH:mm") & vbTab) & vbLf)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Sets up the profile Bar in the admin as a user would: its account, the presentation type
+    ''' with the default text "Bienvenidos", a fixed message, a direct message, the filter
+    ''' cerveza -> caña and the blacklisted 0034600999000. Returns its id.
+    ''' </summary>
+    Private Shared Function Perfil(ByVal tipo As String, ByVal presentacion As Action(Of usrWindow)) As Long
+        Dim f = AdminTests.Abrir()
+        f.TabControl1.SelectedTab = f.TabPage5
+        TestDb.Answering(Sub() f.usrFiltros1.btnAgregar.PerformClick(), "cerveza", "caña")
+        f.usrFiltros1.Activo = True
+        f.TabControl1.SelectedTab = f.TabPage4
+        TestDb.Answering(Sub() f.usrListaNegra1.btnAceptar.PerformClick(), "0034600999000")
+        Dim w = AdminTests.Editor(f)
+        w.txtUserName.Text = "demo" : w.txtPassWord.Text = "demo1" : w.txtWordClave.Text = "TVSHOW"
+        w.cmbTipoPresentacion.Text = tipo
+        presentacion(w)
+        w.TabControl1.SelectedTab = w.TabPage4
+        w.UsrGancho1.Activo = True
+        TestDb.Answering(Sub() w.UsrGancho1.btnAceptar.PerformClick(), "Happy hour")
+        w.txtMensajeDirecto.Text = "Feliz cumpleaños, Ana"
+        w.btnEnviarMensajeDirecto.PerformClick()
+        TestDb.Answering(Sub() f.btnAplicar.PerformClick())
+        f.Close()
+        Return w.idWindow
+    End Function
+
+    Private Shared Function Textos(ByVal c As Control) As IEnumerable(Of String)
+        If TypeOf c Is usrTexto OrElse TypeOf c Is usrTextoScroll Then Return {CStr(c.GetType().GetField("_texto", Privado).GetValue(c))}
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) Textos(k)).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Shows the presenter and gathers the texts it puts on screen until all of esperados have
+    ''' appeared or a minute has passed; then F3 closes it (the only profile).
+    ''' </summary>
+    Private Shared Function Mostrar(ByVal frm As Form, ByVal ParamArray esperados() As String) As HashSet(Of String)
+        Dim vistos As New HashSet(Of String)
+        frm.Show()
+        Dim fin As Date = Now.AddMinutes(1)
+        Do
+            Application.DoEvents()
+            vistos.UnionWith(Textos(frm).Where(Function(t) t IsNot Nothing))
+            Threading.Thread.Sleep(20)
+        Loop Until esperados.All(Function(e) vistos.Contains(e)) OrElse Now > fin
+        Dim relojes = frm.GetType().GetFields(Privado).Where(Function(x) x.FieldType Is GetType(Timers.Timer)).Select(Function(x) CType(x.GetValue(frm), Timers.Timer))
+        For Each r In relojes : r.Stop() : Next
+        Threading.Thread.Sleep(500)
+        For Each r In relojes : r.Stop() : Next
+        GetType(Control).GetMethod("OnKeyDown", Privado).Invoke(frm, New Object() {New KeyEventArgs(Keys.F3)})
+        Assert.IsTrue(frm.IsDisposed, "F3 closes the presenter of the only profile")
+        Return vistos
+    End Function
+
+    <Test> Public Sub TelevisionShowsDefaultDirectFixedAndFilteredGatewayTexts()
+        Dim id = Perfil("Televisión", Sub(w)
+                                            w.UsrPresentacion1.TXTDefault = "Bienvenidos"
+                                            w.UsrPresentacion1.Delay = 1
+                                        End Sub)
+        Dim vistos = Mostrar(New smstv.frmMain With {.idWindow = id}, "Bienvenidos", "Feliz cumpleaños, Ana", "Happy hour", "Quiero una caña")
+        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Feliz cumpleaños, Ana", "Happy hour", "Quiero una caña"})
+        Assert.IsFalse(vistos.Any(Function(t) t.Contains("vetado")), "no message from a blacklisted number")
+        Dim guardados = New clsBBDD().Consulta("select codsms, movil from mensajes where idwindow=" & id & " and codsms<>'0' order by codsms").Tables(0).Rows.Cast(Of DataRow)
+        Assert.AreEqual({"0034600111222", "0034600999000"}, guardados.Select(Function(r) CStr(r("movil"))).ToArray(), "the gateway's SMS are stored in mensajes")
+    End Sub
+
+    <Test> Public Sub ScrollShowsDefaultTextAndGatewaySms()
+        Dim id = Perfil("Scroll", Sub(w)
+                                      w.UsrPresentacionScroll1.TXTDefault = "Bienvenidos"
+                                      w.UsrPresentacionScroll1.Velocity = 20
+                                  End Sub)
+        Dim vistos = Mostrar(New smstv.frmScroll With {.idWindow = id}, "Bienvenidos", "Quiero una caña")
+        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña"})
+    End Sub
+
+    <Test> Public Sub StaticShowsDefaultTextAndGatewaySms()
+        Dim id = Perfil("Estático", Sub(w)
+                                        w.UsrPresentacionEstatico1.TXTDefault = "Bienvenidos"
+                                        w.UsrPresentacionEstatico1.NumWindows = 3
+                                        w.UsrPresentacionEstatico1.TiempoExposicion = 2
+                                    End Sub)
+        Dim vistos = Mostrar(New smstv.frmEstatico With {.idWindow = id}, "Bienvenidos", "Quiero una caña")
+        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña"})
+    End Sub
+
+    <Test> Public Sub StartWithoutProfilesSaysSoAlsoOnAProtectedDatabase()
+        StringAssert.Contains("No hay ningún perfil Creado.", TestDb.Answering(Sub() smstv.ModMain.main(New String() {})).Single())
+        TestDb.Answering(Sub() Call New UtilAccess().ChangePassWord("s3cret"))
+        Dim c As New clsConfig
+        c.Write("passbd", New clsCrypt(clsCrypt.Providers.TripleDES).Encrypt("s3cret", "<clave-passbd>"))
+        c.save()
+        Call New UtilAccess().esContraseña("")
+        ' A refused password would end the process (End) instead of reaching the profiles.
+        StringAssert.Contains("No hay ningún perfil Creado.", TestDb.Answering(Sub() smstv.ModMain.main(New String() {})).Single())
+        Assert.AreEqual("s3cret", New UtilAccess().getPass())
+    End Sub
+
+    <Test> Public Sub SeveralProfilesAreChosenFromTheListAndF3GoesBackToIt()
+        Dim f = AdminTests.Abrir()
+        f.TabControl1.SelectedTab = f.TabPage3
+        AdminTests.Boton(f, f.ToolBarButton1, "Bar")
+        AdminTests.Boton(f, f.ToolBarButton1, "Pub")
+        f.Close()
+        Dim elegido As Long
+        Dim sel As New smstv.frmSelect
+        AddHandler sel.Abrir, Sub(id) elegido = id
+        sel.Show()
+        Dim pub = sel.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Pub")
+        pub.Selected = True
+        GetType(Control).GetMethod("OnDoubleClick", Privado).Invoke(sel.ListView1, New Object() {EventArgs.Empty})
+        Assert.AreEqual(CLng(pub.Tag), elegido)
+        sel.Close()
+
+        Dim lista As smstv.frmSelect = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               lista = Application.OpenForms.OfType(Of smstv.frmSelect).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If lista IsNot Nothing Then t.Stop() : lista.Close()
+                           End Sub
+        t.Start()
+        Mostrar(New smstv.frmMain With {.idWindow = elegido})
+        t.Dispose()
+        Assert.IsNotNull(lista, "F3 shows the list again")
+        Assert.AreEqual(2, lista.ListView1.Items.Count)
+    End Sub
+
+    <Test> Public Sub MediaStartShowsTheProfilesImageThenVideoThenImageAgain()
+        Dim f = AdminTests.Abrir()
+        Dim id As Long = AdminTests.Editor(f).idWindow
+        f.Close()
+        ' The admin stores media paths in lower case, so the files are in a lower-case folder.
+        Dim carpeta As String = Path.Combine(Path.GetTempPath(), "smstvmedia")
+        Directory.CreateDirectory(carpeta)
+        Dim foto As String = Path.Combine(carpeta, "foto.png"), clip As String = Path.Combine(carpeta, "clip.avi")
+        Using b As New Drawing.Bitmap(8, 8) : b.Save(foto, Drawing.Imaging.ImageFormat.Png) : End Using
+        File.WriteAllText(clip, "")
+        For Each m In {foto, clip}
+            Dim u As New Multimedia(0)
+            u.DR("idwindow") = id : u.DR("idtipo") = If(m = foto, 1, 2) : u.DR("ruta") = m
+            u.update()
+        Next
+        Dim frm As New smstv.frmMultimedia
+        frm.cargar(id, 640, 200, 1)
+        frm.Show()
+        Dim v = frm.UsrVisorMultimedia1
+        Dim vistos As New List(Of String)
+        Dim fin As Date = Now.AddSeconds(30)
+        Do Until vistos.Count >= 3 OrElse Now > fin
+            Application.DoEvents()
+            Dim ahora As String = If(v.AxMediaPlayer1.Visible, "video " & v.AxMediaPlayer1.FileName, If(v.PictureBox1.Visible, "imagen", ""))
+            If ahora <> "" AndAlso (vistos.Count = 0 OrElse vistos.Last <> ahora) Then vistos.Add(ahora)
+            Threading.Thread.Sleep(20)
+        Loop
+        v.Timer1.Stop()
+        frm.Close()
+        Assert.AreEqual({"imagen", "video " & clip, "imagen"}, vistos.ToArray())
+    End Sub
+End Class
