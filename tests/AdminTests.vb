@@ -106,6 +106,52 @@ Public Class AdminTests
         f.Close()
     End Sub
 
+    <Test> Public Sub AnotherDatabaseIsUsedAfterAplicarAndKeptByAceptarNotCancelar()
+        Dim otra As String = IO.Path.Combine(TestDb.Folder, "otra.mdb")
+        IO.File.Copy(IO.Path.Combine(TestDb.Folder, "bdsmstv.mdb"), otra)
+        Dim f = Abrir()
+        f.TabControl1.SelectedTab = f.TabPage3
+        Boton(f, f.ToolBarButton1, "Bar")
+        f.TabControl1.SelectedTab = f.TabPage2
+        TestDb.Answering(Sub() f.bntBBDD.PerformClick(), otra)
+        Assert.AreEqual(otra, f.txtBBDD.Text)
+        f.btnCancelar.PerformClick()
+        Assert.IsTrue(f.IsDisposed)
+        StringAssert.EndsWith("bdsmstv.mdb", New clsConfig().Read("pathbd"), "Cancelar saves nothing")
+
+        Dim g = Abrir()
+        g.TabControl1.SelectedTab = g.TabPage2
+        TestDb.Answering(Sub() g.bntBBDD.PerformClick(), otra)
+        TestDb.Answering(Sub() g.btnAplicar.PerformClick())
+        Assert.AreEqual(otra, New clsConfig().Read("pathbd"))
+        Assert.AreEqual(0, New Ventanas().Count, "the profile Bar is in the other database")
+        g.UsrRemitente1.Usuario = "cuenta"
+        g.btnAceptar.PerformClick()
+        Assert.IsTrue(g.IsDisposed)
+        Assert.AreEqual("cuenta", New clsBBDD().Consulta("select valor from config where clave='RemitenteUser'").Tables(0).Rows(0)(0))
+    End Sub
+
+    <Test> Public Sub RechargeLinkStartsTheRechargePage()
+        ' A stand-in for the desktop's opener records what it is asked to open.
+        Dim bin As String = IO.Path.Combine(TestDb.Folder, "bin"), abierto As String = IO.Path.Combine(TestDb.Folder, "abierto.txt")
+        IO.Directory.CreateDirectory(bin)
+        IO.File.WriteAllText(IO.Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & abierto & "'" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & path)
+        Dim f = Abrir()
+        f.TabControl1.SelectedTab = f.TabPage6
+        Try
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.UsrRemitente1.LinkLabel1, New Object() {New LinkLabelLinkClickedEventArgs(f.UsrRemitente1.LinkLabel1.Links(0))})
+            Dim fin As Date = Now.AddSeconds(10)
+            Do Until IO.File.Exists(abierto) OrElse Now > fin : Threading.Thread.Sleep(50) : Loop
+            StringAssert.Contains("/informacion/recarga_sms.php", IO.File.ReadAllText(abierto))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+            f.Close()
+        End Try
+    End Sub
+
     <Test> Public Sub SenderAccountIsStoredEncryptedAndReadBack()
         Dim f = Abrir()
         f.UsrRemitente1.Usuario = "cuenta"

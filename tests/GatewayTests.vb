@@ -27,7 +27,7 @@ Public Class GatewayTests
 
     <Test> Public Sub UnreachableGatewayIsAConnectionError()
         Dim c As New clsConfig
-        c.Write("urlgetsms", "http://127.0.0.1:18889/telapp/menvixml2.php")
+        c.Write("urlgetsms", "http://127.0.0.1:18889/recibir")
         c.save()
         Assert.AreEqual(clsGetSMS.TError.Connect, New clsGetSMS().VerifyCredential("demo", "demo1", "TVSHOW", 0, 1))
         Assert.IsNull(New clsGetSMS().getSMS("demo", "demo1", "TVSHOW", 0, 10, "Todo"), "the display's connection error")

@@ -41,7 +41,7 @@ Public Module TestDb
         IO.File.WriteAllLines(Path.Combine(GatewayFolder, "cuentas.txt"), cuentas)
         IO.File.WriteAllText(Path.Combine(GatewayFolder, "entrada.txt"), "# palabra clave, movil, fecha, texto" & vbLf)
         IO.File.WriteAllText(Path.Combine(GatewayFolder, "enviados.txt"), "")
-        IO.File.AppendAllText(Path.Combine(Application.StartupPath, "config.ini"), "urlgetsms" & vbTab & "http://127.0.0.1:18888/telapp/menvixml2.php" & vbCrLf & "urlsendsms" & vbTab & "http://127.0.0.1:18888/servlet/melbetoMessage.servlet.Servlet" & vbCrLf)
+        IO.File.AppendAllText(Path.Combine(Application.StartupPath, "config.ini"), "urlgetsms" & vbTab & "http://127.0.0.1:18888/recibir" & vbCrLf & "urlsendsms" & vbTab & "http://127.0.0.1:18888/enviar" & vbCrLf)
     End Sub
 
     ''' <summary>
