@@ -35,11 +35,18 @@ Public Class EditorTests
     End Sub
 
     <Test> Public Sub EachPresentationTypeIsSavedAndReadBack()
+        Dim fuente As String = Drawing.FontFamily.Families.Last().Name
         w.UsrPresentacion1.TXTDefault = "Bienvenidos"
         w.UsrPresentacion1.WidthPercent = 80
+        w.UsrPresentacion1.FontName = fuente
         Dim r = Reabrir()
         Assert.AreEqual("Bienvenidos", r.UsrPresentacion1.TXTDefault)
         Assert.AreEqual(80, r.UsrPresentacion1.WidthPercent)
+        Using ventana As New Form
+            ventana.Controls.Add(r)
+            ventana.Show()
+            Assert.AreEqual(fuente, r.UsrPresentacion1.FontName, "the stored font stays once the editor is shown")
+        End Using
 
         w.cmbTipoPresentacion.Text = "Scroll"
         w.UsrPresentacionScroll1.Velocity = 9

@@ -135,8 +135,9 @@ Public Class usrPresentacion
         End Get
         Set(ByVal Value As String)
             Try
-                ' cmbFuentes is a DropDownList filled in Load, so this only takes effect for a
-                ' name already in the list.
+                ' cmbFuentes is a DropDownList, so this only takes effect for a name in the list;
+                ' the list is filled here when FontName is set before Load.
+                If Me.cmbFuentes.Items.Count = 0 Then cargarFuentes()
                 Me.cmbFuentes.Text = Value
             Catch
 
@@ -327,6 +328,15 @@ Public Class usrPresentacion
 
     Private Sub usrPresentacion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.loadToolTip()
+        If Me.cmbFuentes.Items.Count = 0 Then cargarFuentes()
+
+        ' The first family is the default when no FontName was set before Load. Items(0) throws
+        ' if there are no installed families.
+        If Me.cmbFuentes.Text = "" Then Me.cmbFuentes.Text = CStr(Me.cmbFuentes.Items.Item(0))
+        Me.mostrar()
+    End Sub
+
+    Private Sub cargarFuentes()
         'Cargo las fuentes del sistema
         Dim fam As FontFamily
 
@@ -334,11 +344,6 @@ Public Class usrPresentacion
             Me.cmbFuentes.Items.Add(fam.Name)
 
         Next
-
-        ' A FontName set before Load is overwritten here by the first family. Items(0) throws if
-        ' there are no installed families.
-        Me.cmbFuentes.Text = CStr(Me.cmbFuentes.Items.Item(0))
-        Me.mostrar()
     End Sub
 
     Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
