@@ -10,6 +10,23 @@ Public Class GatewayTests
         TestDb.Gateway("demo" & vbTab & "demo1" & vbTab & "TVSHOW" & vbTab & "10" & vbTab & "600999888")
     End Sub
 
+    ''' <summary>
+    ''' Saves the sender account demo in "Plataformas Globales" and opens a new profile in the editor
+    ''' with a message received from each of these numbers.
+    ''' </summary>
+    Private Shared Function ConCuentaYMensajes(ByVal f As frmMain, ByVal ParamArray moviles() As String) As usrWindow
+        f.UsrRemitente1.Usuario = "demo"
+        f.UsrRemitente1.Password = "demo1"
+        TestDb.Answering(Sub() f.btnAplicar.PerformClick())
+        Dim w = AdminTests.Editor(f)
+        For Each movil In moviles
+            Dim m As New clsMensajeServer(0)
+            m.DR("idwindow") = w.idWindow : m.DR("movil") = movil : m.DR("mensaje") = "hola" : m.DR("fecha") = Now
+            m.update()
+        Next
+        Return w
+    End Function
+
     <Test> Public Sub VerifyTellsAccountUserAndKeywordApart()
         Dim f = AdminTests.Abrir()
         Dim w = AdminTests.Editor(f)
@@ -46,15 +63,7 @@ Public Class GatewayTests
 
     <Test> Public Sub ManualSendGoesOutMarksAnsweredAndIsRecorded()
         Dim f = AdminTests.Abrir()
-        f.UsrRemitente1.Usuario = "demo"
-        f.UsrRemitente1.Password = "demo1"
-        TestDb.Answering(Sub() f.btnAplicar.PerformClick())
-        Dim w = AdminTests.Editor(f)
-        For Each movil In {"600111222", "600555666"}
-            Dim m As New clsMensajeServer(0)
-            m.DR("idwindow") = w.idWindow : m.DR("movil") = movil : m.DR("mensaje") = "hola" : m.DR("fecha") = Now
-            m.update()
-        Next
+        Dim w = ConCuentaYMensajes(f, "600111222", "600555666")
         w.TabControl1.SelectedTab = w.TabPage9
         w.txtListamoviles.Text = "600111222;600333444"
         w.TextBox1.Text = "Gracias por participar"
@@ -75,15 +84,7 @@ Public Class GatewayTests
 
     <Test> Public Sub MassSendReachesEveryNumberButBlacklistedOnes()
         Dim f = AdminTests.Abrir()
-        f.UsrRemitente1.Usuario = "demo"
-        f.UsrRemitente1.Password = "demo1"
-        TestDb.Answering(Sub() f.btnAplicar.PerformClick())
-        Dim w = AdminTests.Editor(f)
-        For Each movil In {"600111222", "600333444", "600111222", "600999000"}
-            Dim m As New clsMensajeServer(0)
-            m.DR("idwindow") = w.idWindow : m.DR("movil") = movil : m.DR("mensaje") = "hola" : m.DR("fecha") = Now
-            m.update()
-        Next
+        Dim w = ConCuentaYMensajes(f, "600111222", "600333444", "600111222", "600999000")
         Dim negro As New ListaNegra("600999000")
         negro.DR("movil") = "600999000"
         negro.update()
