@@ -30,11 +30,7 @@ Public Class usrSendSMS
     End Sub
 
     Private Sub btnEnviar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviar.Click
-        Dim config As New Hashtable
-        For Each r As DataRow In New clsBBDD().Consulta("select * from config").Tables(0).Rows
-            config(r("clave").ToString.ToLower) = r("valor").ToString
-        Next
-        Dim user As String = config("remitenteuser") & "", pass As String = config("remitentepass") & "", remitenteConfig As String = config("remitenterem") & ""
+        Dim user As String = usrWindow.getClaveValor("RemitenteUser"), pass As String = usrWindow.getClaveValor("RemitentePass"), remitenteConfig As String = usrWindow.getClaveValor("RemitenteRem")
         If pass <> "" Then pass = New clsCrypt(clsCrypt.Providers.TripleDES).Decrypt(pass, "<clave-remitente>")
         If user = "" Or pass = "" Then
             MsgBox("Debe rellenar el nombre de usuario y contraseña de acceso a la plataforma SMS.", MsgBoxStyle.Exclamation)

@@ -519,7 +519,7 @@ Public Class usrWindow
         End If
     End Sub
 
-    Private Function getClaveValor(ByVal clave As String) As String
+    Friend Shared Function getClaveValor(ByVal clave As String) As String
         With New clsBBDD
             ' Single quotes in the key are doubled for the SQL literal.
             Dim ds As DataSet = .Consulta("select valor from config where clave='" & clave.Replace("'", "''") & "'")
