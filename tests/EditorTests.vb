@@ -35,11 +35,13 @@ Public Class EditorTests
     End Sub
 
     <Test> Public Sub EachPresentationTypeIsSavedAndReadBack()
+        Dim r = Reabrir()
+        Assert.AreEqual("Arial", New Ventana(w.idWindow).DR("font"), "the new profile's font, not installed, is kept")
         Dim fuente As String = Drawing.FontFamily.Families.Last().Name
         w.UsrPresentacion1.TXTDefault = "Bienvenidos"
         w.UsrPresentacion1.WidthPercent = 80
         w.UsrPresentacion1.FontName = fuente
-        Dim r = Reabrir()
+        r = Reabrir()
         Assert.AreEqual("Bienvenidos", r.UsrPresentacion1.TXTDefault)
         Assert.AreEqual(80, r.UsrPresentacion1.WidthPercent)
         Using ventana As New Form
@@ -88,6 +90,7 @@ Public Class EditorTests
         g.Cargar(w.idWindow)
         Assert.AreEqual(2, g.ListView1.Items.Count)
         Activar(g.ListView1, 0, "Happy hour a las 9")
+        Assert.AreEqual("Happy hour a las 9", g.ListView1.Items(0).Text, "the list shows the edit")
         g.ListView1.SelectedItems.Clear()
         g.ListView1.Items(1).Selected = True
         TestDb.Answering(Sub() g.btnEliminar.PerformClick(), "Yes")
@@ -101,6 +104,7 @@ Public Class EditorTests
         Assert.AreEqual({"Feliz cumpleaños, Ana", "0"}, {m("mensaje"), m("codsms")})
         Assert.IsTrue(CBool(m("directo")))
         Assert.IsFalse(CBool(m("aparecido")))
+        Assert.That(CDate(m("fecha")), [Is].EqualTo(Now).Within(2).Minutes, "on a 24-hour clock")
     End Sub
 
     <Test> Public Sub AdvertsAndMediaAreAddedEditedAndDeleted()
@@ -116,7 +120,8 @@ Public Class EditorTests
         Assert.AreEqual({"/srv/anuncios/vino.png"}, New publicidads(w.idWindow).Cast(Of publicidad).Select(Function(x) CStr(x.DR("publicidad"))).ToArray())
 
         w.TabControl1.SelectedTab = w.TabPage3
-        Dim foto As String = Path.Combine(TestDb.Folder, "foto.png"), clip As String = Path.Combine(TestDb.Folder, "clip.avi")
+        Dim foto As String = Path.Combine(TestDb.Folder, "Media", "Foto.png"), clip As String = Path.Combine(TestDb.Folder, "Media", "Clip.avi")
+        Directory.CreateDirectory(Path.GetDirectoryName(foto))
         File.WriteAllText(foto, "") : File.WriteAllText(clip, "")
         Dim u = w.UsrMultimedia1
         TestDb.Answering(Sub() u.btnAceptar.PerformClick(), foto)
@@ -125,7 +130,7 @@ Public Class EditorTests
         u.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "imagen").Selected = True
         TestDb.Answering(Sub() u.btnEliminar.PerformClick(), "Yes")
         Dim left = New MultiMedias(w.idWindow).Cast(Of Multimedia).Single()
-        Assert.AreEqual({2, clip.ToLower()}, {CInt(left.DR("idtipo")), left.DR("ruta")}, "the path is stored in lower case")
+        Assert.AreEqual({2, clip}, {CInt(left.DR("idtipo")), left.DR("ruta")}, "the path is stored as chosen")
     End Sub
 
     <Test> Public Sub ReceivedMessagesAreListedDeletedBlacklistedAndAnswered()

@@ -95,6 +95,8 @@ Public Class GatewayTests
         Dim enviados = File.ReadAllLines(Path.Combine(TestDb.GatewayFolder, "enviados.txt")).Select(Function(l) l.Split(vbTab)(3))
         CollectionAssert.AreEquivalent({"600111222", "600333444"}, enviados)
         Assert.AreEqual(2, New clsBBDD().Consulta("select * from respuestasmovil").Tables(0).Rows.Count)
+        Dim contestado = New clsBBDD().Consulta("select movil, contestado from mensajes order by movil").Tables(0)
+        Assert.AreEqual({True, True, True, False}, contestado.Rows.Cast(Of DataRow).Select(Function(r) CBool(r("contestado"))).ToArray())
         f.Close()
     End Sub
 End Class

@@ -135,6 +135,8 @@ Partial Class frmMain
         'TabPage6
         '
         Me.TabPage6.Controls.Add(Me.UsrRemitente1)
+        Me.TabPage6.Controls.Add(Me.lblInfoRemitente)
+        Me.TabPage6.Controls.Add(Me.Label1)
         Me.TabPage6.Location = New System.Drawing.Point(4, 25)
         Me.TabPage6.Name = "TabPage6"
         Me.TabPage6.Size = New System.Drawing.Size(720, 531)
@@ -218,7 +220,6 @@ Partial Class frmMain
         Me.TabPage3.Controls.Add(Me.Label16)
         Me.TabPage3.Controls.Add(Me.ListView1)
         Me.TabPage3.Controls.Add(Me.ToolBar1)
-        Me.TabPage3.Controls.Add(Me.lblInfoRemitente)
         Me.TabPage3.Location = New System.Drawing.Point(4, 25)
         Me.TabPage3.Name = "TabPage3"
         Me.TabPage3.Size = New System.Drawing.Size(720, 531)
@@ -330,7 +331,6 @@ Partial Class frmMain
         'TabPage5
         '
         Me.TabPage5.Controls.Add(Me.usrFiltros1)
-        Me.TabPage5.Controls.Add(Me.Label1)
         Me.TabPage5.Location = New System.Drawing.Point(4, 25)
         Me.TabPage5.Name = "TabPage5"
         Me.TabPage5.Size = New System.Drawing.Size(720, 531)

@@ -104,6 +104,12 @@ Public Class frmMain
 
     End Sub
 
+    Private Sub TabControl1_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles TabControl1.DrawItem
+        ' The tabs are owner drawn: each shows its page's caption.
+        e.DrawBackground()
+        TextRenderer.DrawText(e.Graphics, TabControl1.TabPages(e.Index).Text, e.Font, e.Bounds, e.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+    End Sub
+
     Private Sub cargar()
         Dim sPath As String = Application.StartupPath
         If Not sPath.EndsWith("\") Then sPath = sPath & "\"

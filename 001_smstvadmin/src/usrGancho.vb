@@ -56,6 +56,7 @@ Public Class usrGancho
         f.Id = ListView1.SelectedItems(0).Tag
         f._idWindow = _idWindow
         f.ShowDialog()
+        cargarlista()
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged

@@ -96,11 +96,9 @@ Public Class usrMultimedia
         Me.OpenFileDialog1.ShowDialog(Me)
         Dim archivo, extension As String
         For Each archivo In Me.OpenFileDialog1.FileNames
-            ' The path is stored lowercased.
-            archivo = archivo.ToLower()
             ' Takes the text after the last dot. A name without a dot yields the whole path, falls
             ' to Case Else and is stored as video.
-            extension = archivo.Substring(archivo.LastIndexOf(".") + 1)
+            extension = archivo.Substring(archivo.LastIndexOf(".") + 1).ToLower()
             Dim u As New Multimedia(0)
             Select Case extension
                 Case "gif", "bmp", "jpg", "jpeg", "png", "wmf"

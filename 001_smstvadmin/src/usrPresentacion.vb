@@ -135,9 +135,10 @@ Public Class usrPresentacion
         End Get
         Set(ByVal Value As String)
             Try
-                ' cmbFuentes is a DropDownList, so this only takes effect for a name in the list;
-                ' the list is filled here when FontName is set before Load.
+                ' cmbFuentes is a DropDownList, so a stored name that isn't installed is added to
+                ' the list to be kept; the list is filled here when FontName is set before Load.
                 If Me.cmbFuentes.Items.Count = 0 Then cargarFuentes()
+                If Value <> "" AndAlso Not Me.cmbFuentes.Items.Contains(Value) Then Me.cmbFuentes.Items.Add(Value)
                 Me.cmbFuentes.Text = Value
             Catch
 

@@ -62,7 +62,7 @@ Public Class usrSendSMS
         Me.Cursor = Cursors.WaitCursor
         Dim enviados As Collection = sms.Send(remitente, lista, txtMensaje.Text)
         For Each r As DataRow In mensajes.Tables(0).Rows
-            If r("idwindow") = _idWindow AndAlso enviados.Contains(r("movil")) Then r("contestado") = True
+            If r("idwindow") = _idWindow AndAlso New ArrayList(enviados).Contains(r("movil")) Then r("contestado") = True
         Next
         mensajes.DB.Actualizar()
 

@@ -386,7 +386,6 @@ Partial Public Class usrWindow
         Me.TiempoVueltaActividad.Name = "TiempoVueltaActividad"
         Me.TiempoVueltaActividad.Size = New System.Drawing.Size(64, 20)
         Me.TiempoVueltaActividad.TabIndex = 2
-        Me.TiempoVueltaActividad.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.TiempoVueltaActividad.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'Label13
@@ -405,7 +404,6 @@ Partial Public Class usrWindow
         Me.TiempoInactividad.Name = "TiempoInactividad"
         Me.TiempoInactividad.Size = New System.Drawing.Size(64, 20)
         Me.TiempoInactividad.TabIndex = 1
-        Me.TiempoInactividad.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label12
         '
@@ -424,7 +422,6 @@ Partial Public Class usrWindow
         Me.TiempoRefresco.Name = "TiempoRefresco"
         Me.TiempoRefresco.Size = New System.Drawing.Size(64, 20)
         Me.TiempoRefresco.TabIndex = 0
-        Me.TiempoRefresco.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.TiempoRefresco.Value = New Decimal(New Integer() {60, 0, 0, 0})
         '
         'Label11
@@ -444,7 +441,6 @@ Partial Public Class usrWindow
         Me.TiempoMultimedia.Name = "TiempoMultimedia"
         Me.TiempoMultimedia.Size = New System.Drawing.Size(64, 20)
         Me.TiempoMultimedia.TabIndex = 3
-        Me.TiempoMultimedia.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.TiempoMultimedia.Value = New Decimal(New Integer() {5, 0, 0, 0})
         '
         'Label18
@@ -504,7 +500,6 @@ Partial Public Class usrWindow
         Me.MinPublicidad.Name = "MinPublicidad"
         Me.MinPublicidad.Size = New System.Drawing.Size(64, 20)
         Me.MinPublicidad.TabIndex = 7
-        Me.MinPublicidad.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.MinPublicidad.Value = New Decimal(New Integer() {60, 0, 0, 0})
         '
         'Label6
@@ -549,7 +544,6 @@ Partial Public Class usrWindow
         Me.MinAntiguoMensaje.Name = "MinAntiguoMensaje"
         Me.MinAntiguoMensaje.Size = New System.Drawing.Size(64, 20)
         Me.MinAntiguoMensaje.TabIndex = 6
-        Me.MinAntiguoMensaje.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.MinAntiguoMensaje.Value = New Decimal(New Integer() {60, 0, 0, 0})
         '
         'Label5
@@ -586,7 +580,6 @@ Partial Public Class usrWindow
         Me.SegDelayGancho.Name = "SegDelayGancho"
         Me.SegDelayGancho.Size = New System.Drawing.Size(64, 20)
         Me.SegDelayGancho.TabIndex = 1
-        Me.SegDelayGancho.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.SegDelayGancho.Value = New Decimal(New Integer() {60, 0, 0, 0})
         Me.SegDelayGancho.Visible = False
         '

@@ -496,7 +496,7 @@ Public Class usrWindow
             """" + "0" + """" + "," + _
             """" + "0" + """" + "," + _
             """" + txtMensajeDirecto.Text.Replace("""", """""") + """" + ",""" + _
-            Format(Now, "M/d/yyyy hh:mm") + """,1)")
+            Format(Now, "M/d/yyyy HH:mm") + """,1)")
 
         End With
         txtMensajeDirecto.Text = ""
