@@ -87,8 +87,8 @@ Public Class DisplayTests
                                       w.UsrPresentacionScroll1.TXTDefault = "Bienvenidos"
                                       w.UsrPresentacionScroll1.Velocity = 20
                                   End Sub)
-        Dim vistos = Mostrar(New smstv.frmScroll With {.idWindow = id}, "Bienvenidos", "Quiero una caña")
-        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña"})
+        Dim vistos = Mostrar(New smstv.frmScroll With {.idWindow = id}, "Bienvenidos", "Quiero una caña", "Feliz cumpleaños, Ana")
+        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña", "Feliz cumpleaños, Ana"})
     End Sub
 
     <Test> Public Sub StaticShowsDefaultTextAndGatewaySms()
@@ -97,8 +97,30 @@ Public Class DisplayTests
                                         w.UsrPresentacionEstatico1.NumWindows = 3
                                         w.UsrPresentacionEstatico1.TiempoExposicion = 2
                                     End Sub)
-        Dim vistos = Mostrar(New smstv.frmEstatico With {.idWindow = id}, "Bienvenidos", "Quiero una caña")
-        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña"})
+        Dim vistos = Mostrar(New smstv.frmEstatico With {.idWindow = id}, "Bienvenidos", "Quiero una caña", "Feliz cumpleaños, Ana")
+        CollectionAssert.IsSupersetOf(vistos, {"Bienvenidos", "Quiero una caña", "Feliz cumpleaños, Ana"})
+    End Sub
+
+    <TestCase("Televisión"), TestCase("Scroll"), TestCase("Estático")>
+    Public Sub PendingMessagesAtStartAreMarkedShownUnseenWithTheOption(ByVal tipo As String)
+        Dim id = Perfil(tipo, Sub(w)
+                                  w.CheckBox2.Checked = True
+                                  w.MinAntiguoMensaje.Value = 1
+                                  w.UsrPresentacionScroll1.Velocity = 20
+                                  w.UsrPresentacionEstatico1.NumWindows = 3
+                                  w.UsrPresentacionEstatico1.TiempoExposicion = 2
+                              End Sub)
+        ' One old message already shown, so the direct message, once marked shown, isn't among the
+        ' old messages replayed (the newest MinAntiguoMensaje by code).
+        Dim visto As New clsMensajeServer(0)
+        visto.DR("idwindow") = id : visto.DR("codsms") = "5" : visto.DR("movil") = "0034600555666" : visto.DR("mensaje") = "Ya visto" : visto.DR("fecha") = Now : visto.DR("aparecido") = True
+        visto.update()
+        Dim frm As Form = If(tipo = "Scroll", New smstv.frmScroll With {.idWindow = id}, If(tipo = "Estático", CType(New smstv.frmEstatico With {.idWindow = id}, Form), New smstv.frmMain With {.idWindow = id}))
+        Dim vistos = Mostrar(frm, "Quiero una caña", "Happy hour", "Ya visto")
+        CollectionAssert.DoesNotContain(vistos, "Feliz cumpleaños, Ana")
+        Dim directo = New clsBBDD().Consulta("select aparecido, fechaenvio from mensajes where codsms='0'").Tables(0).Rows(0)
+        Assert.IsTrue(CBool(directo("aparecido")))
+        Assert.IsFalse(IsDBNull(directo("fechaenvio")))
     End Sub
 
     <Test> Public Sub StartWithoutProfilesSaysSoAlsoOnAProtectedDatabase()
@@ -146,7 +168,6 @@ Public Class DisplayTests
         Dim f = AdminTests.Abrir()
         Dim id As Long = AdminTests.Editor(f).idWindow
         f.Close()
-        ' The admin stores media paths in lower case, so the files are in a lower-case folder.
         Dim carpeta As String = Path.Combine(Path.GetTempPath(), "smstvmedia")
         Directory.CreateDirectory(carpeta)
         Dim foto As String = Path.Combine(carpeta, "foto.png"), clip As String = Path.Combine(carpeta, "clip.avi")

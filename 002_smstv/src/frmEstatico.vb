@@ -141,12 +141,17 @@ Public Class frmEstatico
 
         ' RefrescarConfiguracion must run before the loaders, because they read hayGanchos,
         ' hayPublicidad and MinAntiguioMensaje. cargarVentanas comes last because it needs
-        ' NumWindows and filled queues.
+        ' NumWindows and filled queues. NoEnviarPendientes is read first, as
+        ' RefrescarConfiguracion starts the thread that loads the pending messages.
+        Configuracion.NoEnviarPendientes = New Ventana(idWindow).DR("NoEnviarPendientes")
         loadMensajesDirectosComprobar()
         RefrescarConfiguracion()
         loadMensajesAntiguos()
         loadMensajesFijos()
         loadPublicidad()
+        ' Under Mono the maximized window keeps its designed size until it is shown, so it takes
+        ' the screen's size here, for the first round's slots.
+        Me.Size = Screen.FromControl(Me).WorkingArea.Size
         cargarVentanas()
     End Sub
     Private Sub frmScroll_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

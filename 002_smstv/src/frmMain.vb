@@ -81,6 +81,8 @@ Public Class frmMain
         bd.Cerrar()
         bd = Nothing
         ShowCursor(False) 'lo mas importante
+        ' Read before Refrescar, which starts the thread that loads pending messages.
+        Configuracion.NoEnviarPendientes = New Ventana(idWindow).DR("NoEnviarPendientes")
         loadMensajesDirectosComprobar()
         Refrescar()
         FLastPublicidad = Now()

@@ -71,6 +71,8 @@ Public Class frmScroll
         bbdd.Cerrar()
         bbdd = Nothing
 
+        ' Read before RefrescarConfiguracion, which starts the thread that loads pending messages.
+        Configuracion.NoEnviarPendientes = New Ventana(idWindow).DR("NoEnviarPendientes")
         loadMensajesDirectosComprobar()
 
         RefrescarConfiguracion()
