@@ -61,8 +61,9 @@ Public Class usrSendSMS
 
         Me.Cursor = Cursors.WaitCursor
         Dim enviados As Collection = sms.Send(remitente, lista, txtMensaje.Text)
+        Dim marcar As New ArrayList(enviados)
         For Each r As DataRow In mensajes.Tables(0).Rows
-            If r("idwindow") = _idWindow AndAlso New ArrayList(enviados).Contains(r("movil")) Then r("contestado") = True
+            If r("idwindow") = _idWindow AndAlso marcar.Contains(r("movil")) Then r("contestado") = True
         Next
         mensajes.DB.Actualizar()
 
