@@ -39,7 +39,12 @@ Public Class GatewayTests
         StringAssert.EndsWith("nombre de usuario o contraseña incorrecta.", verificar("demo", "nope", "TVSHOW"))
         StringAssert.EndsWith("nombre de usuario o contraseña incorrecta.", verificar("otro", "demo1", "TVSHOW"))
         StringAssert.EndsWith("palabra clave no encontrada.", verificar("demo", "demo1", "OTRA"))
+        TestDb.Gateway("a&b" & vbTab & "p+q%1=" & vbTab & "TVSHOW" & vbTab & "10" & vbTab & "600")
+        StringAssert.EndsWith("Conexion a la plataforma SMS correcta.", verificar("a&b", "p+q%1=", "TVSHOW"))
         f.Close()
+        Dim g As New clsGetSMS
+        Assert.AreEqual(clsGetSMS.TError.Ok, g.VerifyCredential("a&b", "p+q%1=", "TVSHOW", 0, 1))
+        Assert.IsNotNull(g.getSMS("a&b", "p+q%1=", "TVSHOW", 0, 10, "Todo"), "the same object asks again")
     End Sub
 
     <Test> Public Sub UnreachableGatewayIsAConnectionError()

@@ -55,6 +55,9 @@ Public Class LibraryTests
         Dim again As New clsConfig
         Assert.AreEqual("abc", again.Read("passbd"))
         Assert.AreEqual("", again.Read("absent"))
+        conf.Write("RemitenteUser", "demo")
+        conf.save()
+        Assert.AreEqual("demo", New clsConfig().Read("RemitenteUser"), "a mixed-case key read back after a restart")
         StringAssert.EndsWith("bdsmstv.mdb", again.Read("pathbd"))
     End Sub
 
@@ -79,6 +82,54 @@ Public Class LibraryTests
         Dim ds As DataSet = New clsBBDD().Consulta("select valor from config where clave='HayFiltros'")
         Assert.AreEqual("0", ds.Tables(0).Rows(0)(0))
         Assert.AreEqual(2, New clsBBDD().Consulta("select * from config").Tables(0).Rows.Count)
+        Assert.AreEqual("1", New clsBBDD().versionBBDD())
+        Assert.IsTrue(v.crearCampo("windows", "Nuevo", "text(25)", ""), "a column with no default")
+        Assert.IsTrue(v.existeCampo("windows", "Nuevo"))
+    End Sub
+
+    <Test> Public Sub NewRowSavedTwiceIsStoredOnce()
+        Dim negro As New ListaNegra("600")
+        negro.DR("movil") = "600"
+        negro.update()
+        negro.update()
+        Dim f As New Filtro(0)
+        f.DR("filtro") = "a" : f.DR("sustituir") = "b"
+        f.update()
+        f.update()
+        Dim g As New Gancho(0)
+        g.DR("idwindow") = 1 : g.DR("mensaje") = "m" : g.DR("delay") = 1
+        g.update()
+        g.update()
+        Dim db As New clsBBDD
+        Assert.AreEqual(1, db.Consulta("select * from listanegra").Tables(0).Rows.Count)
+        Assert.AreEqual(1, db.Consulta("select * from filtros").Tables(0).Rows.Count)
+        Assert.AreEqual(1, db.Consulta("select * from ganchos").Tables(0).Rows.Count)
+    End Sub
+
+    ' The text controls of the display, painted before their first text, and a picture then text.
+    <Test> Public Sub TextControlsPaintBeforeAndBetweenTexts()
+        Dim errores As New List(Of Exception)
+        Dim h As New Threading.ThreadExceptionEventHandler(Sub(s, e) errores.Add(e.Exception))
+        AddHandler Application.ThreadException, h
+        Dim t As New usrTexto With {.Size = New Drawing.Size(300, 100)}
+        Dim sc As New usrTextoScroll With {.Size = New Drawing.Size(300, 100)}
+        Dim f As New Form
+        f.Controls.AddRange({t, sc})
+        f.Show()
+        Try
+            t.Refresh() : sc.Refresh()
+            t.mostrarPicture("", 20, "Sans", Drawing.Color.Black, Drawing.FontStyle.Regular, "", Drawing.Color.White, Drawing.Color.Blue, 0, 50, "Logo", "Pie", 12, 10, Drawing.Color.Red)
+            Application.DoEvents()
+            Dim foto As String = Path.Combine(TestDb.Folder, "foto.png")
+            Using b As New Drawing.Bitmap(10, 10) : b.Save(foto) : End Using
+            sc.mostrar(foto, 20, "Sans", Drawing.Color.Black, Drawing.FontStyle.Regular, False, Drawing.Color.White, True)
+            sc.mostrar("hola", 20, "Sans", Drawing.Color.Black, Drawing.FontStyle.Regular, False, Drawing.Color.White)
+            Assert.IsFalse(sc.Controls.Cast(Of Control).Any(Function(c) c.Visible), "the picture is gone once a text is shown")
+        Finally
+            RemoveHandler Application.ThreadException, h
+            f.Close()
+        End Try
+        Assert.IsEmpty(errores)
     End Sub
 
     ' The Jet SQL the programs send: double-quoted strings, M/d/yyyy dates, true/false, top n.

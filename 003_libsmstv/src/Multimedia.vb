@@ -30,6 +30,7 @@ Public Class Multimedia
     Public Sub update()
         If EsNuevo Then
             vdr.Table.DataSet.Tables(0).Rows.Add(vdr)
+            EsNuevo = False
         End If
         CType(vdr.Table.DataSet, dataset2).DB.Actualizar()
     End Sub

@@ -122,11 +122,12 @@ Public Class VerifyBaseDatos
     End Function
     ''' <summary>
     ''' Builds, for example, "ALTER TABLE mensajes ADD COLUMN contestado bit Default 0" from
-    ''' ("mensajes", "contestado", "bit", "0"). Returns False on any error.
+    ''' ("mensajes", "contestado", "bit", "0"); an empty default adds no Default clause. Returns
+    ''' False on any error.
     ''' </summary>
     Public Function crearCampo(ByVal tableName As String, ByVal campo As String, ByVal tipo As String, ByVal vDefault As String) As Boolean
         Try
-            bbdd.Consulta2("ALTER TABLE " & tableName & " ADD COLUMN " & campo & " " & tipo & " Default " & vDefault)
+            bbdd.Consulta2("ALTER TABLE " & tableName & " ADD COLUMN " & campo & " " & tipo & IIf(vDefault = "", "", " Default " & vDefault))
         Catch
             Return (False)
         End Try

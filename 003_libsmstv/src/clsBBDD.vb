@@ -60,6 +60,7 @@ Public Class clsBBDD
             ds.DB = Me
             da.Fill(ds)
         Catch
+            cn.Close()
             Return Nothing
         End Try
 
@@ -77,8 +78,11 @@ Public Class clsBBDD
         da = New OleDbDataAdapter(sql, cn)
         cmd = New OleDbCommandBuilder(da)
         ds.DB = Me
-        da.Fill(ds)
-        cn.Close()
+        Try
+            da.Fill(ds)
+        Finally
+            cn.Close()
+        End Try
         Return ds
 
     End Function
@@ -100,7 +104,7 @@ Public Class clsBBDD
 
         Try
 
-            Dim version As DataSet = Consulta("Select * from config where clave='version'")
+            Dim version As DataSet = Consulta("Select * from config where clave='bbddVersion'")
             If version Is Nothing Then Return ""
             ' An empty string covers both a failed query and a missing version row.
             If version.Tables(0).Rows.Count = 0 Then Return ""

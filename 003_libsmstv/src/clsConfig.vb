@@ -7,7 +7,7 @@ Imports Scripting
 ''' </summary>
 Public Class clsConfig
 
-    Private ha As New Hashtable
+    Private ha As New Hashtable(StringComparer.OrdinalIgnoreCase)
     Public Sub New()
         Dim fso As New FileSystemObjectClass
         Dim path = Application.StartupPath
@@ -33,7 +33,7 @@ Public Class clsConfig
             ' stripped here.
             Dim colum() = linea.Replace(Chr(10), "").Trim.Split(vbTab)
             Try
-                ' Keys load in lower case; Read and Write use the key as given. Lines without a
+                ' Keys load in lower case and are matched without regard to case. Lines without a
                 ' tab or with a repeated key are skipped.
                 ha.Add(colum(0).ToLower, colum(1))
             Catch

@@ -9,7 +9,7 @@ Public Class clsGetSMS
         Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
         Dim conf As New clsConfig
         If conf.Read("urlgetsms") <> "" Then url = conf.Read("urlgetsms")
-        Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
+        Dim postparam As String = "usuario=" + Uri.EscapeDataString(user) + "&password=" + Uri.EscapeDataString(pass) + "&tag=" + Uri.EscapeDataString(clave) + "&tiemporesp=20" + _
                     "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
         postparam = postparam & "&ver=" & Mid(iniciarmensajes, 1, 1)
         Dim contenido As String
@@ -53,7 +53,7 @@ Public Class clsGetSMS
         Dim url As String = "https://secure.smsgateway.example/telapp/menvixml2.php"
         Dim conf As New clsConfig
         If conf.Read("urlgetsms") <> "" Then url = conf.Read("urlgetsms")
-        Dim postparam As String = "usuario=" + user + "&password=" + pass + "&tag=" + clave + "&tiemporesp=20" + _
+        Dim postparam As String = "usuario=" + Uri.EscapeDataString(user) + "&password=" + Uri.EscapeDataString(pass) + "&tag=" + Uri.EscapeDataString(clave) + "&tiemporesp=20" + _
                     "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
         Dim contenido As String
 
@@ -69,7 +69,6 @@ Public Class clsGetSMS
 
         contenido = Trim(contenido).Replace(vbCrLf, "")
 
-        x = Nothing
         If contenido = "ERROR:1" Then
             Return TError.Connect
         ElseIf contenido = "ERROR:2" Then

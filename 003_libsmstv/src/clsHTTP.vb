@@ -35,6 +35,7 @@ Public Class clsHTTP
                 Dim respuesta As String
                 Dim responseStream As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
                 respuesta = responseStream.ReadToEnd()
+                responseStream.Close()
                 resultado.fallo = False
                 resultado.ContenidoWeb = respuesta
                 Return resultado
@@ -65,6 +66,7 @@ Public Class clsHTTP
                 Dim respuesta As String
                 Dim responseStream As IO.StreamReader = New IO.StreamReader(response.GetResponseStream())
                 respuesta = responseStream.ReadToEnd()
+                responseStream.Close()
                 resultado.fallo = False
                 resultado.ContenidoWeb = respuesta
                 Return resultado

@@ -31,7 +31,7 @@ Public Class clsMensajeServer
     End Property
 
     Public Sub update()
-        If EsNuevo Then vdr.Table.DataSet.Tables(0).Rows.Add(vdr)
+        If EsNuevo Then vdr.Table.DataSet.Tables(0).Rows.Add(vdr) : EsNuevo = False
         ' Requires the row's DataSet to be a dataset2 filled by clsBBDD.
         CType(vdr.Table.DataSet, dataset2).DB.Actualizar()
     End Sub

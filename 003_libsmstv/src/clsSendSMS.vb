@@ -20,7 +20,7 @@ Public Class clsSendSMS
     Sub New(ByVal user As String, ByVal pass As String)
         sms.Usuario = user
         sms.Clave = pass
-        sms.URL = "http://premium.smsgateway.example/servlet/melbetoMessage.servlet.Servlet"
+        sms.URL = "https://premium.smsgateway.example/servlet/melbetoMessage.servlet.Servlet"
         Dim conf As New clsConfig
         If conf.Read("urlsendsms") <> "" Then sms.URL = conf.Read("urlsendsms")
         sms.SendParam = "xml="

@@ -10,8 +10,8 @@ Public Class usrTexto
     Dim _FontColor As Color
     Dim _FontColorLogo As Color
     Dim _fontName As String
-    Dim _txtLogo As String
-    Dim _txtPie As String
+    Dim _txtLogo As String = ""
+    Dim _txtPie As String = ""
     Dim _FImage As String
     Dim _Style As System.Drawing.FontStyle
     Dim _tSizetxtPie As Integer
@@ -58,7 +58,9 @@ Public Class usrTexto
 
         If _FImage <> "" Then
             Try
+                Dim anterior As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(_FImage, True)
+                If anterior IsNot Nothing Then anterior.Dispose()
             Catch ex As Exception
 
             End Try
@@ -78,6 +80,10 @@ Public Class usrTexto
 
     Overloads Sub mostrarPicture(ByVal texto As String, ByVal Tsize As Integer, ByVal fontname As String, ByVal FontColor As Color, ByVal Style As System.Drawing.FontStyle, ByVal FImage As String, ByVal Fcolor1 As Color, ByVal Fcolor2 As Color, ByVal delay As Integer, ByVal _LeftTexto As Long, ByVal txtLogo As String, ByVal txtPie As String, ByVal TSizetxtLogo As Integer, ByVal tSizetxtPie As Integer, ByVal FontColorLogo As Color)
         _txtLogo = txtLogo
+        _txtPie = txtPie
+        _tSizetxtPie = tSizetxtPie
+        _tSizetxtLogo = TSizetxtLogo
+        _FontColorLogo = FontColorLogo
         Panel1.Left = _LeftTexto
         Panel1.Width = Me.Width - Panel1.Left - 5
 
@@ -102,7 +108,9 @@ Public Class usrTexto
 
         If _FImage <> "" Then
             Try
+                Dim anterior As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(_FImage, True)
+                If anterior IsNot Nothing Then anterior.Dispose()
 
                 Label1.Visible = False
                 Panel1.Visible = False
@@ -125,17 +133,19 @@ Public Class usrTexto
 
     Private Sub usrTexto_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim rect1 As New RectangleF(0, 0, 10, Me.Height)
-        Dim lmode As New LinearGradientBrush(rect1, _Fcolor1, _Fcolor2, LinearGradientMode.Vertical)
-        e.Graphics.FillRectangle(lmode, 0, 0, Me.Width, Me.Height)
+        Using lmode As New LinearGradientBrush(rect1, _Fcolor1, _Fcolor2, LinearGradientMode.Vertical)
+            e.Graphics.FillRectangle(lmode, 0, 0, Me.Width, Me.Height)
+        End Using
     End Sub
 
     Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
+        ' Nothing to draw before mostrar has given a font size.
+        If _size = 0 Then Exit Sub
 
-
-        Dim myBrush As New SolidBrush(_FontColor)
-        Dim myFont As New System.Drawing.Font(_fontName, _size, _Style, GraphicsUnit.Pixel)
-        Dim rect1 As New RectangleF(0, 0, Panel1.Width, Panel1.Height)
-        e.Graphics.DrawString(_texto, myFont, myBrush, rect1)
+        Using myBrush As New SolidBrush(_FontColor), myFont As New System.Drawing.Font(_fontName, _size, _Style, GraphicsUnit.Pixel)
+            Dim rect1 As New RectangleF(0, 0, Panel1.Width, Panel1.Height)
+            e.Graphics.DrawString(_texto, myFont, myBrush, rect1)
+        End Using
 
     End Sub
 
@@ -145,23 +155,23 @@ Public Class usrTexto
 
     Private Sub Label1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Label1.Paint
         If _txtLogo.Trim <> "" Then
-            Dim myBrush As New SolidBrush(_FontColorLogo)
-            Dim myFont As New System.Drawing.Font(_fontName, _tSizetxtLogo, _Style, GraphicsUnit.Pixel)
-            Dim rect1 As RectangleF
-            If _txtPie.Trim <> "" Then
-                rect1 = New RectangleF(0, 0, Label1.Width, Label1.Height - _tSizetxtLogo)
-            Else
-                rect1 = New RectangleF(0, 0, Label1.Width, Label1.Height)
-            End If
+            Using myBrush As New SolidBrush(_FontColorLogo), myFont As New System.Drawing.Font(_fontName, _tSizetxtLogo, _Style, GraphicsUnit.Pixel)
+                Dim rect1 As RectangleF
+                If _txtPie.Trim <> "" Then
+                    rect1 = New RectangleF(0, 0, Label1.Width, Label1.Height - _tSizetxtLogo)
+                Else
+                    rect1 = New RectangleF(0, 0, Label1.Width, Label1.Height)
+                End If
 
-            e.Graphics.DrawString(_txtLogo, myFont, myBrush, rect1)
+                e.Graphics.DrawString(_txtLogo, myFont, myBrush, rect1)
+            End Using
         End If
 
         If _txtPie.Trim <> "" Then
-            Dim myBrush1 As New SolidBrush(_FontColorLogo)
-            Dim myFont1 As New System.Drawing.Font(_fontName, _tSizetxtPie, _Style, GraphicsUnit.Pixel)
-            Dim rect2 As New RectangleF(0, Label1.Height - _tSizetxtLogo, Label1.Width, Label1.Height)
-            e.Graphics.DrawString(_txtPie, myFont1, myBrush1, rect2)
+            Using myBrush1 As New SolidBrush(_FontColorLogo), myFont1 As New System.Drawing.Font(_fontName, _tSizetxtPie, _Style, GraphicsUnit.Pixel)
+                Dim rect2 As New RectangleF(0, Label1.Height - _tSizetxtLogo, Label1.Width, Label1.Height)
+                e.Graphics.DrawString(_txtPie, myFont1, myBrush1, rect2)
+            End Using
         End If
     End Sub
 End Class

@@ -29,12 +29,16 @@ Public Class usrTextoScroll
 
         If _ISPicture Then
             Try
+                Dim anterior As Image = PictureBox1.Image
                 PictureBox1.Image = Image.FromFile(_texto, True)
+                If anterior IsNot Nothing Then anterior.Dispose()
                 PictureBox1.Visible = True
                 Me.Controls.Add(PictureBox1)
             Catch ex As Exception
 
             End Try
+        Else
+            PictureBox1.Visible = False
         End If
 
         _size = Tsize
@@ -43,11 +47,11 @@ Public Class usrTextoScroll
     End Sub
 
     Private Sub UserControl_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        If Not _ISPicture Then
-            Dim myBrush As New SolidBrush(_FontColor)
-            Dim myFont As New System.Drawing.Font(_fontName, _size, _Style, GraphicsUnit.Pixel)
-            Dim rect1 As New RectangleF(0, 0, Me.Width, Me.Height)
-            e.Graphics.DrawString(_texto, myFont, myBrush, rect1)
+        If Not _ISPicture AndAlso _size > 0 Then
+            Using myBrush As New SolidBrush(_FontColor), myFont As New System.Drawing.Font(_fontName, _size, _Style, GraphicsUnit.Pixel)
+                Dim rect1 As New RectangleF(0, 0, Me.Width, Me.Height)
+                e.Graphics.DrawString(_texto, myFont, myBrush, rect1)
+            End Using
         End If
     End Sub
 End Class
