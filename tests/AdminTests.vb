@@ -37,6 +37,18 @@ Public Class AdminTests
         Assert.AreEqual("s3cret", New UtilAccess().getPass())
         StringAssert.EndsWith("bdsmstv.mdb", f.txtBBDD.Text)
         f.Close()
+
+        ' The password dialog closed instead: the administration closes too.
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.OfType(Of frmSolicitarPassword)().FirstOrDefault(Function(x) x.Visible)
+                               If d IsNot Nothing Then d.BeginInvoke(New Action(AddressOf d.Close))
+                           End Sub
+        t.Start()
+        f = Abrir()
+        t.Dispose()
+        Application.DoEvents()
+        Assert.IsFalse(f.Visible)
     End Sub
 
     <Test> Public Sub ProfilesAreCreatedSwitchedAndDeleted()
@@ -61,6 +73,7 @@ Public Class AdminTests
         Boton(f, f.ToolBarButton2, "Yes")
         Assert.AreEqual(1, New Ventanas().Count)
         Assert.AreEqual("Bar", New Ventanas().Item(0).DR("name"))
+        Assert.IsFalse(f.ToolBarButton4.Enabled, "nothing is selected once the list is reloaded")
         f.Close()
     End Sub
 

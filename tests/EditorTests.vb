@@ -65,6 +65,11 @@ Public Class EditorTests
         r = Reabrir()
         Assert.AreEqual(2, New Ventana(w.idWindow).DR("Tipo"))
         Assert.AreEqual({3, 20}, {r.UsrPresentacionEstatico1.NumWindows, r.UsrPresentacionEstatico1.TiempoExposicion})
+
+        Call New clsBBDD().Consulta("update windows set BackColorAlternate='', CabeceraBackColor=''")
+        r = New usrWindow
+        r.cargar(w.idWindow)
+        Assert.AreEqual(20, r.UsrPresentacionEstatico1.TiempoExposicion, "a profile with empty colours is loaded whole")
     End Sub
 
     <Test> Public Sub AccessAndAdvancedValuesAreSavedAndReadBack()

@@ -72,6 +72,9 @@ Public Class frmMain
 
     Private Sub cerrar()
         pasarAuth = False
+        ' Without the password the administration is not opened. The dialog is shown from Load,
+        ' so the window closes once Load has returned.
+        BeginInvoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -323,6 +326,8 @@ Public Class frmMain
 
     Private Sub loadperfiles()
         ListView1.Items.Clear()
+        ' Clearing selects nothing, so the buttons that need a selection are turned off.
+        ListView1_SelectedIndexChanged(ListView1, EventArgs.Empty)
         Dim colls As New libsmstv.Ventanas
         Dim w As libsmstv.Ventana
         For Each w In colls

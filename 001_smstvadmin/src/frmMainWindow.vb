@@ -195,6 +195,8 @@ Public Class frmMainWindow
                     If s.DR("fontcolorlogo") <> "" Then UsrPresentacionScroll1.FontColorLogo = Drawing.Color.FromArgb(s.DR("fontcolorlogo"))
                     UsrPresentacionScroll1.TextoLogoPie = s.DR("TextoPie")
                     UsrPresentacionScroll1.HeightLogoPie = s.DR("FontSizePie")
+                Case 2
+                    cmbTipoPresentacion.Text = "Estático"
             End Select
         End If
         On Error GoTo 0
@@ -253,7 +255,7 @@ Public Class frmMainWindow
             s.DR("TiempoRefresco") = TiempoRefresco.Value
             s.DR("TiempoInactividad") = TiempoInactividad.Value
             s.DR("TiempoVueltaActividad") = TiempoVueltaActividad.Value
-            s.DR("Tipo") = IIf(cmbTipoPresentacion.Text = "Televisión", 0, 1)
+            s.DR("Tipo") = cmbTipoPresentacion.Items.IndexOf(cmbTipoPresentacion.Text)
             s.DR("haymultimedia") = UsrMultimedia1.HayMultimedia
             s.DR("tiempomultimedia") = TiempoMultimedia.Value
             s.DR("IniciarMensaje") = cmbObtenerMensajes.Text
@@ -337,7 +339,7 @@ Public Class frmMainWindow
             Exit Sub
         End If
         Dim b As New clsBBDD
-        b.Consulta("insert into mensajes (idwindow,codsms,movil,mensaje,fecha,directo) values (1,""0"",""0"",""" & Replace(txtMensajeDirecto.Text, """", """""") & """,""" & Format(Now, "M/d/yyyy hh:mm") & """,1)")
+        b.Consulta("insert into mensajes (idwindow,codsms,movil,mensaje,fecha,directo) values (1,""0"",""0"",""" & Replace(txtMensajeDirecto.Text, """", """""") & """,""" & Format(Now, "M/d/yyyy HH:mm") & """,1)")
         b = Nothing
         txtMensajeDirecto.Text = ""
     End Sub

@@ -535,7 +535,7 @@ Public Class frmWindows
     End Function
 
     Private Sub btnEnviarSMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviarSMS.Click
-        On Error Resume Next
+        On Error GoTo ErrorEnvio
 
         ' The sender login comes from the config table, not from this profile's fields.
         Dim userNameSMS As String = getClaveValor("RemitenteUser")
@@ -636,9 +636,12 @@ Public Class frmWindows
         Me.Cursor = Cursors.Default
         MsgBox("Se han enviado " & ListaOUT.Count & " mensajes." & vbCrLf & _
                "Saldo actual " & send.LastSaldo & " credito/s.", MsgBoxStyle.Information)
+        Exit Sub
+ErrorEnvio:
+        Me.Cursor = Cursors.Default
+        MsgBox("Error en el envío de mensajes." & vbCrLf & "Err:" & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage6.Enter
-        MsgBox("1")
     End Sub
 End Class

@@ -128,6 +128,8 @@ Partial Public Class usrMensajes
         Dim li As ListViewItem
         Dim lanegra As libsmstv.ListaNegra
         For Each li In ListView1.SelectedItems
+            ' A direct message has no number to block.
+            If li.SubItems(1).Text = "Directo" Then Continue For
             lanegra = New libsmstv.ListaNegra(li.SubItems(1).Text)
             lanegra.DR("movil") = li.SubItems(1).Text()
             lanegra.update()
@@ -141,6 +143,7 @@ Partial Public Class usrMensajes
         Dim lisubitem As ListViewItem
         Dim cadena As String
         For Each lisubitem In ListView1.SelectedItems
+            If lisubitem.SubItems(1).Text = "Directo" Then Continue For
             cadena = cadena & lisubitem.SubItems(1).Text & "; "
         Next
         ' ParentForm must be frmMain, with a usrWindow as the first control in Panel2.

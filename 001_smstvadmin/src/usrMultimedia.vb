@@ -40,8 +40,7 @@ Public Class usrMultimedia
         Dim uu As MultiMedias
         Dim i As System.Windows.Forms.ListViewItem
 
-        ' Any error while loading is ignored, so the list keeps whatever rows were added before
-        ' it.
+        ' An error while loading is shown, and the list keeps whatever rows were added before it.
         Try
             Me.ListView1.Items.Clear()
             uu = New MultiMedias(_idWindow)
@@ -57,8 +56,8 @@ Public Class usrMultimedia
             Next
             uu = Nothing
             u = Nothing
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Error al cargar la lista." & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub

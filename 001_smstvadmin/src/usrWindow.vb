@@ -214,33 +214,34 @@ Public Class usrWindow
 
                 'UsrPresentacionEstatico1
                 UsrPresentacionEstatico1.TXTDefault = .DR("textodefault")
-                ' The static presentation fields are read with no error handler. One empty colour
-                ' or unconvertible column stops cargar, and CambiarPresentacion is then not set.
+                ' The static presentation fields are read with no error handler: an empty colour
+                ' column keeps the editor's colour, and an unconvertible column stops cargar, so
+                ' CambiarPresentacion is then not set.
                 UsrPresentacionEstatico1.WidthPercent = .DR("Width")
 
 
-                UsrPresentacionEstatico1.BackColor1 = System.Drawing.Color.FromArgb(.DR("BackColor1"))
-                UsrPresentacionEstatico1.BackColor2 = System.Drawing.Color.FromArgb(.DR("BackColor2"))
+                If .DR("BackColor1") <> "" Then UsrPresentacionEstatico1.BackColor1 = System.Drawing.Color.FromArgb(.DR("BackColor1"))
+                If .DR("BackColor2") <> "" Then UsrPresentacionEstatico1.BackColor2 = System.Drawing.Color.FromArgb(.DR("BackColor2"))
                 UsrPresentacionEstatico1.IsAlternate = .DR("IsAlternate")
-                UsrPresentacionEstatico1.BackColorAlternate = System.Drawing.Color.FromArgb(.DR("BackColorAlternate"))
+                If .DR("BackColorAlternate") <> "" Then UsrPresentacionEstatico1.BackColorAlternate = System.Drawing.Color.FromArgb(.DR("BackColorAlternate"))
 
                 UsrPresentacionEstatico1.FontName = .DR("font")
                 UsrPresentacionEstatico1.FontSize = .DR("fontsize")
                 UsrPresentacionEstatico1.FontIsBoldName = .DR("fontisbold")
-                UsrPresentacionEstatico1.FontColor = System.Drawing.Color.FromArgb(.DR("fontcolor"))
+                If .DR("fontcolor") <> "" Then UsrPresentacionEstatico1.FontColor = System.Drawing.Color.FromArgb(.DR("fontcolor"))
                 UsrPresentacionEstatico1.BackImage = .DR("BackImage")
 
                 UsrPresentacionEstatico1.HeightLogo = .DR("Heightlogo")
 
-                UsrPresentacionEstatico1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("FontColorLogo"))
+                If .DR("FontColorLogo") <> "" Then UsrPresentacionEstatico1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("FontColorLogo"))
 
                 UsrPresentacionEstatico1.FontSizeLogo = .DR("FontSizeLogo")
                 UsrPresentacionEstatico1.TXTLogor = .DR("textologo")
 
 
-                UsrPresentacionEstatico1.CabeceraBackColor = System.Drawing.Color.FromArgb(.DR("CabeceraBackColor"))
+                If .DR("CabeceraBackColor") <> "" Then UsrPresentacionEstatico1.CabeceraBackColor = System.Drawing.Color.FromArgb(.DR("CabeceraBackColor"))
                 UsrPresentacionEstatico1.CabeceraAltura = .DR("CabeceraAltura")
-                UsrPresentacionEstatico1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("fontcolorlogo"))
+                If .DR("fontcolorlogo") <> "" Then UsrPresentacionEstatico1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("fontcolorlogo"))
                 UsrPresentacionEstatico1.TextoLogoPie = .DR("TextoPie")
                 UsrPresentacionEstatico1.HeightLogoPie = .DR("FontSizePie")
                 UsrPresentacionEstatico1.TiempoExposicion = .DR("TiempoExposicion")
@@ -539,9 +540,8 @@ Public Class usrWindow
     ''' config. It then records the send in respuestas and respuestasmovil.
     ''' </summary>
     Private Sub btnEnviarSMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviarSMS.Click
-        ' This applies to the whole handler: a statement that raises an error is skipped and
-        ' execution carries on with the next one.
-        On Error Resume Next
+        ' An error anywhere in the handler ends the send and is shown at ErrorEnvio.
+        On Error GoTo ErrorEnvio
         Dim raux As System.Data.DataRow
         Dim ds2 As DataSet2
         Dim m, movil As String
@@ -660,7 +660,10 @@ Public Class usrWindow
                 "Saldo actual " & .LastSaldo & " credito/s.", MsgBoxStyle.Information)
         End With
 
-
+        Exit Sub
+ErrorEnvio:
+        Me.Cursor = Cursors.Default
+        MsgBox("Error en el envío de mensajes." & vbCrLf & "Err:" & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged

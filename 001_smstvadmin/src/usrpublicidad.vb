@@ -48,7 +48,8 @@ Public Class usrpublicidad
             Next
             Publicidads = Nothing
             publicidad = Nothing
-        Catch
+        Catch ex As Exception
+            MsgBox("Error al cargar la lista." & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptar.Click
