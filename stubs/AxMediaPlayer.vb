@@ -1,8 +1,8 @@
 ' Stand-in for the ActiveX media player (AxMediaPlayer, msdxm.ocx), which can't be hosted without
 ' COM and renders nothing here. It has the members and events usrVisorMultimedia uses: setting
-' FileName loads the file at once (ReadyStateChange, complete), Play starts it (PlayStateChange),
-' and after PlaySeconds it ends (EndOfStream), so the viewer goes on to its next item. It shows
-' the file's name on black where the video would play.
+' FileName loads the file at once (ReadyStateChange, complete; a missing file throws), Play starts
+' it (PlayStateChange), and after PlaySeconds it ends (EndOfStream), so the viewer goes on to its
+' next item. It shows the file's name on black where the video would play.
 Namespace Global.MediaPlayer
 
     Public Enum ReadyStateConstants
@@ -67,6 +67,7 @@ Namespace Global.AxMediaPlayer
             End Get
             Set(ByVal value As String)
                 reproduccion.Stop()
+                If Not System.IO.File.Exists(value) Then Throw New System.IO.FileNotFoundException("No se puede abrir el archivo.", value)
                 _fileName = value
                 Text = System.IO.Path.GetFileName(value.Replace("\"c, "/"c))
                 RaiseEvent ReadyStateChange(Me, New _MediaPlayerEvents_ReadyStateChangeEvent With {.readyState = MediaPlayer.ReadyStateConstants.mpReadyStateComplete})

@@ -193,5 +193,43 @@ Public Class DisplayTests
         v.Timer1.Stop()
         frm.Close()
         Assert.AreEqual({"imagen", "video " & clip, "imagen"}, vistos.ToArray())
+
+        ' Only a video that can't be opened: it is tried again after the image time.
+        Dim roto As New Multimedia(0)
+        roto.DR("idwindow") = id + 1 : roto.DR("idtipo") = 2 : roto.DR("ruta") = Path.Combine(carpeta, "falta.avi")
+        roto.update()
+        frm = New smstv.frmMultimedia
+        frm.cargar(id + 1, 640, 200, 1)
+        frm.Dispose()
+
+        ' A video first plays to its end; loaded again it still goes on to the image once; stopped
+        ' while a video plays, the image doesn't come.
+        Call New clsBBDD().Consulta("delete from multimedia")
+        For Each m In {clip, foto}
+            Dim u As New Multimedia(0)
+            u.DR("idwindow") = id : u.DR("idtipo") = If(m = foto, 1, 2) : u.DR("ruta") = m
+            u.update()
+        Next
+        frm = New smstv.frmMultimedia
+        frm.cargar(id, 640, 200, 1)
+        frm.Show()
+        v = frm.UsrVisorMultimedia1
+        Dim esperar = Function(cuando As Func(Of Boolean)) As Double
+                          Dim t0 As Date = Now
+                          Do Until cuando() OrElse (Now - t0).TotalSeconds > 12
+                              Application.DoEvents()
+                              Threading.Thread.Sleep(20)
+                          Loop
+                          Return (Now - t0).TotalSeconds
+                      End Function
+        Assert.GreaterOrEqual(esperar(Function() v.PictureBox1.Visible), 4, "the video isn't cut by the image time")
+        esperar(Function() v.AxMediaPlayer1.Visible)
+        v.Cargar(1)
+        Assert.Less(esperar(Function() v.PictureBox1.Visible), 12, "loaded again, the end of the video shows the image")
+        esperar(Function() v.AxMediaPlayer1.Visible)
+        v.Parar()
+        esperar(Function() False)
+        Assert.IsFalse(v.PictureBox1.Visible, "stopped")
+        frm.Close()
     End Sub
 End Class

@@ -14,6 +14,7 @@ Partial Public Class usrVisorMultimedia
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            Timer1.Dispose()
 
         End If
 

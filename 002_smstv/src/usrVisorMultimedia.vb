@@ -8,6 +8,7 @@ Partial Public Class usrVisorMultimedia
     Private proximo As Byte
     Private _tiempoImagen As Byte
     Private Parada As Boolean
+    Private conManejadores As Boolean
     Public _idWindow As Long
 
     Public Sub New()
@@ -29,6 +30,9 @@ Partial Public Class usrVisorMultimedia
         ' Añade al manejador los distintos eventos que va a controlar
         ' He creado yo este método para poder controlar tanto su inicio como su fin
         ' mediante la propiedad Enabled de esta clase
+        ' The handlers are added once, however many times Cargar runs.
+        If conManejadores Then Exit Sub
+        conManejadores = True
 
         AddHandler AxMediaPlayer1.ReadyStateChange, AddressOf AxMediaPlayer1_ReadyStateChange
         AddHandler AxMediaPlayer1.PlayStateChange, AddressOf AxMediaPlayer1_PlayStateChange
@@ -41,9 +45,6 @@ Partial Public Class usrVisorMultimedia
         AddHandler AxMediaPlayer1.PositionChange, AddressOf AxMediaPlayer1_PositionChange
     End Sub
 
-    ''' <summary>
-    ''' Each call adds the handlers again, so a second call makes every event run its handler twice.
-    ''' </summary>
     Public Sub Cargar()
         ''' inicia la carga del multimedia
         Me.loadHandler()
@@ -67,6 +68,8 @@ Partial Public Class usrVisorMultimedia
     End Sub
     Public Sub Parar()
         ''' Para la carga de los recursos multimedia
+        ' Parada also keeps the end of a playing video from showing the next entry, until Cargar.
+        Parada = True
         Me.Timer1.Enabled = False
     End Sub
 
@@ -89,6 +92,7 @@ Partial Public Class usrVisorMultimedia
 
     Private Sub mostrarMultimedia()
         ' muestra el arhivo multimedia que procede.
+        If Parada Then Exit Sub
         If Me.mmS.Count = 0 Then
             AxMediaPlayer1.Visible = False
         Else
@@ -101,13 +105,17 @@ Partial Public Class usrVisorMultimedia
                     PictureBox1.Dock = DockStyle.Fill
                     ' A missing or unreadable image file throws here, uncaught. img must be set
                     ' before PictureBox1 becomes visible, because Paint reads it without a check.
+                    Dim anterior As System.Drawing.Image = Me.img
                     Me.img = System.Drawing.Image.FromFile(r.dr("ruta"))
+                    If anterior IsNot Nothing Then anterior.Dispose()
                     PictureBox1.Visible = True
                     PictureBox1.Refresh()
                     ' Only images restart the timer, so an image stays TiempoImagen seconds.
                     ' Videos advance on EndOfStream instead.
                     Timer1.Enabled = True
                 Case 2 'video
+                    ' The video advances on EndOfStream, not on the image timer.
+                    Timer1.Enabled = False
                     Try
                         AxMediaPlayer1.AnimationAtStart = False
 
@@ -116,10 +124,10 @@ Partial Public Class usrVisorMultimedia
                         Me.AxMediaPlayer1.Visible = False
                         AxMediaPlayer1.FileName = r.dr("ruta")
                     Catch
-                        ' On a load failure the next entry is tried at once. Exit Sub skips the
-                        ' calcularProximo below, which the recursive call has already done.
+                        ' On a load failure the next entry is tried when the image time has
+                        ' passed, so a list of videos that all fail doesn't recurse without end.
                         Me.calcularProximo()
-                        mostrarMultimedia()
+                        Timer1.Enabled = True
                         Exit Sub
                     End Try
             End Select
