@@ -123,6 +123,15 @@ Public Class DisplayTests
         Assert.IsFalse(IsDBNull(directo("fechaenvio")))
     End Sub
 
+    <TestCase(GetType(smstv.frmMain)), TestCase(GetType(smstv.frmScroll)), TestCase(GetType(smstv.frmEstatico)), TestCase(GetType(smstv.frmMainScroll))>
+    Public Sub PhoneNumbersAreTakenOutOfMessagesButTheSendersOwn(ByVal presentador As Type)
+        Dim frm As Form = Activator.CreateInstance(presentador)
+        Dim filtrar = Function(texto As String) CStr(presentador.GetMethod("FiltrarMensaje", Privado).Invoke(frm, New Object() {texto, "0034600111222"}))
+        Assert.AreEqual("Llamame al ya", Text.RegularExpressions.Regex.Replace(filtrar("Llamame al 6 55 44 33 22 ya"), " +", " "))
+        Assert.AreEqual("Soy yo: 600 111 222", filtrar("Soy yo: 600 111 222"))
+        frm.Dispose()
+    End Sub
+
     <Test> Public Sub StartWithoutProfilesSaysSoAlsoOnAProtectedDatabase()
         StringAssert.Contains("No hay ningún perfil Creado.", TestDb.Answering(Sub() smstv.ModMain.main(New String() {})).Single())
         TestDb.Answering(Sub() Call New UtilAccess().ChangePassWord("s3cret"))

@@ -359,10 +359,12 @@ Public Class frmEstatico
             Dim k As Integer = 0
             Dim NumeroAux As String = Match.Result("$0")
             Dim dirs As String = Match.Index & "|"
-            For i = Match.Index + 1 To Cadena.Length
+            ' Mid counts from 1: the scan starts after the first digit and keeps 0-based positions,
+            ' as Remove takes them.
+            For i = Match.Index + 2 To Cadena.Length
                 If Mid(Cadena, i, 1) Like "[0-9]" Then
                     NumeroAux = NumeroAux & Mid(Cadena, i, 1)
-                    dirs = dirs & i & "|"
+                    dirs = dirs & (i - 1) & "|"
                 End If
             Next
 

@@ -309,10 +309,12 @@ Public Class frmMain
             i2 = 0
             o1 = org.Result("$0")
             loc = org.Index & "|"
-            For i1 = org.Index + 1 To tmp.Length
+            ' Mid counts from 1: the scan starts after the first digit and keeps 0-based positions,
+            ' as Remove takes them.
+            For i1 = org.Index + 2 To tmp.Length
                 If Mid(tmp, i1, 1) Like "[0-9]" Then
                     o1 = o1 & Mid(tmp, i1, 1)
-                    loc = loc & i1 & "|"
+                    loc = loc & (i1 - 1) & "|"
                 End If
             Next
             If o1.Length > 7 Then

@@ -407,10 +407,12 @@ Public Class frmMainScroll
             tmpIndex = tmpMatch.Index & "|"
             ' Collects every digit after the first 9, 8 or 6 anywhere in the message, not only
             ' adjacent ones. More than 7 gathered characters counts as a number to strip.
-            For i = (tmpMatch.Index + 1) To mensaje.Length
+            ' Mid counts from 1: the scan starts after the first digit and keeps 0-based positions,
+            ' as Remove takes them.
+            For i = (tmpMatch.Index + 2) To mensaje.Length
                 If Mid(mensaje, i, 1) Like "[0-9]" Then
                     tmpStr2 = tmpStr2 & Mid(mensaje, i, 1)
-                    tmpIndex = tmpIndex & i & "|"
+                    tmpIndex = tmpIndex & (i - 1) & "|"
                 End If
             Next
 

@@ -284,10 +284,12 @@ Public Class frmScroll
             Dim telefono_parte As String = match.Result("$0")
             Dim digitos_borrar As String
             digitos_borrar = match.Index & "|"
-            For i = match.Index + 1 To mensajeFilter.Length
+            ' Mid counts from 1: the scan starts after the first digit and keeps 0-based positions,
+            ' as Remove takes them.
+            For i = match.Index + 2 To mensajeFilter.Length
                 If Mid(mensajeFilter, i, 1) Like "[0-9]" Then
                     telefono_parte = telefono_parte & Mid(mensajeFilter, i, 1)
-                    digitos_borrar = digitos_borrar & i & "|" 'Ponemos el calculo de la posicion del vector que tendremos que borrar más tarde
+                    digitos_borrar = digitos_borrar & (i - 1) & "|" 'Ponemos el calculo de la posicion del vector que tendremos que borrar más tarde
                 End If
             Next
             'Comprobamos si es superior a 7 digitos sino no hace nada
