@@ -113,14 +113,32 @@ Public Class DisplayTests
         ' One old message already shown, so the direct message, once marked shown, isn't among the
         ' old messages replayed (the newest MinAntiguoMensaje by code).
         Dim visto As New clsMensajeServer(0)
-        visto.DR("idwindow") = id : visto.DR("codsms") = "5" : visto.DR("movil") = "0034600555666" : visto.DR("mensaje") = "Ya visto" : visto.DR("fecha") = Now : visto.DR("aparecido") = True
+        visto.DR("idwindow") = id : visto.DR("codsms") = "1" : visto.DR("movil") = "0034600555666" : visto.DR("mensaje") = "Ya visto" : visto.DR("fecha") = Now : visto.DR("aparecido") = True
         visto.update()
-        Dim frm As Form = If(tipo = "Scroll", New smstv.frmScroll With {.idWindow = id}, If(tipo = "Estático", CType(New smstv.frmEstatico With {.idWindow = id}, Form), New smstv.frmMain With {.idWindow = id}))
-        Dim vistos = Mostrar(frm, "Quiero una caña", "Happy hour", "Ya visto")
+        Dim vistos = Mostrar(Presentador(tipo, id), "Quiero una caña", "Happy hour", "Ya visto")
         CollectionAssert.DoesNotContain(vistos, "Feliz cumpleaños, Ana")
         Dim directo = New clsBBDD().Consulta("select aparecido, fechaenvio from mensajes where codsms='0'").Tables(0).Rows(0)
         Assert.IsTrue(CBool(directo("aparecido")))
         Assert.IsFalse(IsDBNull(directo("fechaenvio")))
+    End Sub
+
+    Private Shared Function Presentador(ByVal tipo As String, ByVal id As Long) As Form
+        Return If(tipo = "Scroll", New smstv.frmScroll With {.idWindow = id}, If(tipo = "Estático", CType(New smstv.frmEstatico With {.idWindow = id}, Form), New smstv.frmMain With {.idWindow = id}))
+    End Function
+
+    <TestCase("Televisión"), TestCase("Scroll"), TestCase("Estático")>
+    Public Sub GatewayFetchResumesAfterTheNewestStoredCode(ByVal tipo As String)
+        Dim id = Perfil(tipo, Sub(w)
+                                  w.UsrPresentacionScroll1.Velocity = 20
+                                  w.UsrPresentacionEstatico1.NumWindows = 3
+                                  w.UsrPresentacionEstatico1.TiempoExposicion = 2
+                              End Sub)
+        ' The gateway's newest SMS (code 3) is already stored, after the direct message.
+        Dim guardado As New clsMensajeServer(0)
+        guardado.DR("idwindow") = id : guardado.DR("codsms") = "3" : guardado.DR("movil") = "0034600555666" : guardado.DR("mensaje") = "Ya guardado" : guardado.DR("fecha") = Now
+        guardado.update()
+        Mostrar(Presentador(tipo, id), "Feliz cumpleaños, Ana", "Ya guardado")
+        Assert.AreEqual(0, New clsBBDD().Consulta("select * from mensajes where codsms='2'").Tables(0).Rows.Count, "the older code 2 isn't fetched")
     End Sub
 
     <TestCase(GetType(smstv.frmMain)), TestCase(GetType(smstv.frmScroll)), TestCase(GetType(smstv.frmEstatico)), TestCase(GetType(smstv.frmMainScroll))>

@@ -128,13 +128,14 @@ Public Class frmEstatico
         ShowCursor(0)
         Dim db As New clsBBDD
         Dim ds As DataSet
-        ' Seeds lastMessage so the server fetch resumes from a stored message. With no rows it
-        ' stays 0.
-        ds = db.Consulta("select top 1 idMensaje from mensajes where idWindow=" & idWindow)
+        ' Seeds lastMessage so the server fetch resumes after the newest stored message. With no
+        ' rows it stays 0.
+        ds = db.Consulta("select codsms from mensajes where idWindow=" & idWindow)
         If Not ds Is Nothing Then
-            If ds.Tables(0).Rows.Count = 1 Then
-                lastMessage = ds.Tables(0).Rows(0).Item(0)
-            End If
+            ' The highest gateway code stored; direct messages have code 0.
+            For Each fila As DataRow In ds.Tables(0).Rows
+                If CLng(fila(0)) > lastMessage Then lastMessage = CLng(fila(0))
+            Next
         End If
         db.Cerrar()
         db = Nothing

@@ -72,11 +72,12 @@ Public Class frmMain
         ShowCursor(False) 'lo mas importante
 
         Dim bd As New clsBBDD
-        Dim ds As DataSet = bd.Consulta("select top 1 idMensaje from mensajes where idWindow=" & idWindow)
+        Dim ds As DataSet = bd.Consulta("select codsms from mensajes where idWindow=" & idWindow)
         If Not ds Is Nothing Then
-            If ds.Tables(0).Rows.Count = 1 Then
-                lastMessage = ds.Tables(0).Rows(0).Item(0)
-            End If
+            ' The highest gateway code stored; direct messages have code 0.
+            For Each fila As DataRow In ds.Tables(0).Rows
+                If CLng(fila(0)) > lastMessage Then lastMessage = CLng(fila(0))
+            Next
         End If
         bd.Cerrar()
         bd = Nothing

@@ -15,7 +15,7 @@ Public Class frmMainScroll
 
     Private PosUltimoTexto As Long
     Private errorConexion As Boolean
-    Private Declare Function ShowCursor Lib "user32" (ByVal bShow As Long) As Long
+    Private Declare Function ShowCursor Lib "user32" (ByVal bShow As Integer) As Integer
 
     Private Structure TConfiguracion
         Dim UserSMS As String
@@ -85,6 +85,8 @@ Public Class frmMainScroll
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Hides the cursor for the whole display session; the Closing handler shows it again.
         ShowCursor(0)
+        ' Read before Refrescar, which fills the rest of Configuracion.
+        Configuracion.NoEnviarPendientes = New Ventana(1).DR("NoEnviarPendientes")
         loadMensajesDirectosComprobar()
         ' These loaders run before Refrescar has filled Configuracion, so the flags are False here
         ' and the lists start empty. Caputer reloads them later on background threads.
@@ -156,9 +158,8 @@ Public Class frmMainScroll
         Me.Configuracion.FontSizeLogo = Me.Window.DR("FontSizeLogo")
         Me.Configuracion.textLogo = Me.Window.DR("textologo")
 
-        ' The product is converted to Boolean, so any nonzero refresh time enables the timer. The
-        ' interval stays as set in the designer.
-        Me.Timer1.Enabled = 1000 * Me.Configuracion.TiempoRefresco
+        Me.Timer1.Interval = 1000 * Me.Configuracion.TiempoRefresco
+        Me.Timer1.Enabled = True
         ' The scroll step is 5 ms per Velocidad unit. For example, Velocidad 2 gives 10 ms per
         ' pixel, about 100 pixels a second. Velocidad is a Byte, so the slowest is 1275 ms.
         Me.Scroll.Interval = 5 * Me.Configuracion.Velocidad
@@ -281,8 +282,8 @@ Public Class frmMainScroll
         End If
 
         ' Pending rows stay pending unless NoEnviarPendientes is set; otherwise all of them are
-        ' marked as shown at startup. This runs from Load before Refrescar, so Configuracion still
-        ' holds its default values here.
+        ' marked as shown at startup. This runs from Load before Refrescar, which is why Load reads
+        ' NoEnviarPendientes first.
         If ds.Tables(0).Rows.Count > 0 AndAlso Not Me.Configuracion.NoEnviarPendientes Then
             Exit Sub
         End If
@@ -337,7 +338,7 @@ Public Class frmMainScroll
     Public Sub loadMensajesServer()
 
         Dim M As Mensaje
-        Dim Mensajes As Mensajes
+        Dim Mensajes As Mensajes = msgServer.getSMS(Configuracion.UserSMS, Configuracion.PassSMS, Configuracion.TagSMS, lastMessage, 10, Me.Window.DR("IniciarMensaje") & "")
         If Mensajes Is Nothing Then
             ' errorConexion drives the red dot drawn in Panel2_Paint; Refresh forces that repaint.
             Me.errorConexion = True
