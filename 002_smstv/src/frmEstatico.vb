@@ -81,6 +81,9 @@ Public Class frmEstatico
     Private MensajesDirectos As New SortedList
     Private MensajesAntiguos As New SortedList
     Private ColaPublicidad As New SortedList
+    ' Held by the queue loaders, which run on their own threads, and while the slots are filled, so
+    ' a queue is never rebuilt while it is read.
+    Private ReadOnly colas As New Object
 
     Dim Configuracion As TConfiguracion
     Dim Window As Ventana
@@ -192,65 +195,71 @@ Public Class frmEstatico
     ''' "9".
     ''' </summary>
     Public Sub loadMensajesFijos()
-        MensajesFijos = New SortedList
-        If Configuracion.hayGanchos Then
+        SyncLock colas
+            MensajesFijos = New SortedList
+            If Configuracion.hayGanchos Then
 
-            Dim Ganchos As New Ganchos(idWindow)
-            Dim Gancho As Gancho
-            For Each Gancho In Ganchos
-                If Not MensajesFijos.ContainsKey(CStr(Gancho.DR.Item("idgancho"))) Then MensajesFijos.Add(CStr(Gancho.DR.Item("idgancho")), Gancho)
+                Dim Ganchos As New Ganchos(idWindow)
+                Dim Gancho As Gancho
+                For Each Gancho In Ganchos
+                    If Not MensajesFijos.ContainsKey(CStr(Gancho.DR.Item("idgancho"))) Then MensajesFijos.Add(CStr(Gancho.DR.Item("idgancho")), Gancho)
 
-            Next
-        End If
+                Next
+            End If
+        End SyncLock
     End Sub
     Public Sub loadMensajesDirectos()
-        MensajesDirectos = New SortedList
-        Dim db As New clsBBDD
-        Dim ds As DataSet
-        ds = db.Consulta("Select * from mensajes where idwindow=" & idWindow & " and movil Not in (select movil from listanegra) AND aparecido=false order by codsms")
-        If ds Is Nothing Then Exit Sub
-        ' When at least TiempoVueltaActividad messages are pending, display switches back on. The
-        ' advert clock is reset so a message comes before the next advert. For example, with the
-        ' value 3, three pending messages resume display.
-        If ds.Tables(0).Rows.Count >= Configuracion.TiempoVueltaActividad Then
-            FLastPublicidad = Now
-            VerControl = True
-        End If
-        Dim msg As Mensaje
-        Dim vdr As DataRow
-        For Each vdr In ds.Tables(0).Rows
-            msg = New Mensaje
-            msg.codigo = vdr("codsms")
-            msg.mensaje = vdr("mensaje")
-            msg.movil = vdr("movil")
-            msg.fecha = vdr("fecha")
-            msg.id = vdr("idmensaje")
-            If CDbl(msg.codigo) = 0 Then
-
-                Try
-                    ' Rows with codsms 0 are keyed by the negated idmensaje, so id 42 becomes
-                    ' "-42". This keeps them apart from server codes.
-                    If Not MensajesDirectos.ContainsKey(CStr(CDbl(msg.id) * -1)) Then MensajesDirectos.Add(CStr(CDbl(msg.id) * -1), msg)
-                Catch
-                End Try
-            Else
-                Try
-                    If Not MensajesDirectos.ContainsKey(msg.codigo) Then MensajesDirectos.Add(msg.codigo, msg)
-                Catch
-                End Try
+        SyncLock colas
+            MensajesDirectos = New SortedList
+            Dim db As New clsBBDD
+            Dim ds As DataSet
+            ds = db.Consulta("Select * from mensajes where idwindow=" & idWindow & " and movil Not in (select movil from listanegra) AND aparecido=false order by codsms")
+            If ds Is Nothing Then Exit Sub
+            ' When at least TiempoVueltaActividad messages are pending, display switches back on. The
+            ' advert clock is reset so a message comes before the next advert. For example, with the
+            ' value 3, three pending messages resume display.
+            If ds.Tables(0).Rows.Count >= Configuracion.TiempoVueltaActividad Then
+                FLastPublicidad = Now
+                VerControl = True
             End If
-        Next
+            Dim msg As Mensaje
+            Dim vdr As DataRow
+            For Each vdr In ds.Tables(0).Rows
+                msg = New Mensaje
+                msg.codigo = vdr("codsms")
+                msg.mensaje = vdr("mensaje")
+                msg.movil = vdr("movil")
+                msg.fecha = vdr("fecha")
+                msg.id = vdr("idmensaje")
+                If CDbl(msg.codigo) = 0 Then
 
+                    Try
+                        ' Rows with codsms 0 are keyed by the negated idmensaje, so id 42 becomes
+                        ' "-42". This keeps them apart from server codes.
+                        If Not MensajesDirectos.ContainsKey(CStr(CDbl(msg.id) * -1)) Then MensajesDirectos.Add(CStr(CDbl(msg.id) * -1), msg)
+                    Catch
+                    End Try
+                Else
+                    Try
+                        If Not MensajesDirectos.ContainsKey(msg.codigo) Then MensajesDirectos.Add(msg.codigo, msg)
+                    Catch
+                    End Try
+                End If
+            Next
+
+        End SyncLock
     End Sub
     Public Sub loadPublicidad()
-        ColaPublicidad = New SortedList
-        If Configuracion.hayPublicidad Then
-            Dim ds As New publicidads(idWindow)
-            Dim anuncio As publicidad
-            For Each anuncio In ds
-                ColaPublicidad.Add(CStr(anuncio.DR.Item("idPublicidad")), anuncio)
-            Next
-        End If
+        SyncLock colas
+            ColaPublicidad = New SortedList
+            If Configuracion.hayPublicidad Then
+                Dim ds As New publicidads(idWindow)
+                Dim anuncio As publicidad
+                For Each anuncio In ds
+                    ColaPublicidad.Add(CStr(anuncio.DR.Item("idPublicidad")), anuncio)
+                Next
+            End If
+        End SyncLock
     End Sub
 
     Private Sub loadMultimedia()
@@ -263,36 +272,38 @@ Public Class frmEstatico
     End Sub
 
     Public Sub loadMensajesAntiguos()
+        SyncLock colas
 
-        MensajesAntiguos = New SortedList
-        Dim db As New clsBBDD
-        Dim ds As DataSet
-        ' Takes the MinAntiguioMensaje most recent shown messages by codsms. A value of 0 gives no
-        ' rows.
-        ds = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
-        If ds Is Nothing Then Exit Sub
-        Dim msg As Mensaje
-        Dim vdr As DataRow
-        For Each vdr In ds.Tables(0).Rows
-            msg = New Mensaje
-            msg.codigo = vdr("codsms")
-            msg.mensaje = vdr("mensaje")
-            msg.movil = vdr("movil")
-            msg.fecha = vdr("fecha")
-            msg.id = vdr("idmensaje")
-            If CDbl(msg.codigo) = 0 Then
+            MensajesAntiguos = New SortedList
+            Dim db As New clsBBDD
+            Dim ds As DataSet
+            ' Takes the MinAntiguioMensaje most recent shown messages by codsms. A value of 0 gives no
+            ' rows.
+            ds = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
+            If ds Is Nothing Then Exit Sub
+            Dim msg As Mensaje
+            Dim vdr As DataRow
+            For Each vdr In ds.Tables(0).Rows
+                msg = New Mensaje
+                msg.codigo = vdr("codsms")
+                msg.mensaje = vdr("mensaje")
+                msg.movil = vdr("movil")
+                msg.fecha = vdr("fecha")
+                msg.id = vdr("idmensaje")
+                If CDbl(msg.codigo) = 0 Then
 
-                Try
-                    If Not MensajesAntiguos.ContainsKey(msg.id) Then MensajesAntiguos.Add(msg.id, msg)
-                Catch
-                End Try
-            Else
-                Try
-                    If Not MensajesAntiguos.ContainsKey(msg.codigo) Then MensajesAntiguos.Add(msg.codigo, msg)
-                Catch
-                End Try
-            End If
-        Next
+                    Try
+                        If Not MensajesAntiguos.ContainsKey(msg.id) Then MensajesAntiguos.Add(msg.id, msg)
+                    Catch
+                    End Try
+                Else
+                    Try
+                        If Not MensajesAntiguos.ContainsKey(msg.codigo) Then MensajesAntiguos.Add(msg.codigo, msg)
+                    Catch
+                    End Try
+                End If
+            Next
+        End SyncLock
     End Sub
 
     Public Sub loadMensajesServer()
@@ -316,10 +327,10 @@ Public Class frmEstatico
                 Dim db As New clsBBDD
                 Dim msgServidor As New clsMensajeServer(0)
                 Dim ds As DataSet
-                ' A row is inserted only when no row with that codsms exists in any window. Double
-                ' quotes are doubled inside the quoted literal.
+                ' A row is inserted only when no row with that codsms exists in any window, and not
+                ' when the count fails. Double quotes are doubled inside the quoted literal.
                 ds = db.Consulta("select count(codsms) from mensajes where codsms=" & """" & Replace(msg.codigo, """", """""") & """")
-                If ds.Tables(0).Rows(0).Item(0) = 0 Then
+                If ds IsNot Nothing AndAlso ds.Tables(0).Rows(0).Item(0) = 0 Then
                     msgServidor.DR.Item("idwindow") = idWindow
                     msgServidor.DR("codsms") = msg.codigo
                     msgServidor.DR("mensaje") = msg.mensaje
@@ -500,13 +511,18 @@ Public Class frmEstatico
     End Function
 
     Private Sub cargarVentanas()
+        Dim anteriores(pnMensajes.Controls.Count - 1) As Control
+        pnMensajes.Controls.CopyTo(anteriores, 0)
         pnMensajes.Controls.Clear()
+        For Each anterior As Control In anteriores : anterior.Dispose() : Next
         Dim i As Byte
-        For i = 1 To Configuracion.NumWindows
-            ' numVentana must be set before Caputer, because mostrar reads it to place the slot.
-            numVentana = i - 1
-            Caputer()
-        Next
+        SyncLock colas
+            For i = 1 To Configuracion.NumWindows
+                ' numVentana must be set before Caputer, because mostrar reads it to place the slot.
+                numVentana = i - 1
+                Caputer()
+            Next
+        End SyncLock
         ' TimerVentanas disables itself on Elapsed, so the next rebuild is scheduled only after
         ' this one has finished.
         TimerVentanas.Enabled = True
@@ -795,10 +811,9 @@ Public Class frmEstatico
 
     Private Sub Timer1_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
         ' Timer1 stays off until refrescarColas finishes, so one refresh cycle cannot overlap the
-        ' next.
+        ' next. The settings are read here, on the form's thread, as they set its controls.
         Timer1.Enabled = False
-        Dim thRefrescarConfiguracion As New System.Threading.Thread(AddressOf RefrescarConfiguracion)
-        thRefrescarConfiguracion.Start()
+        RefrescarConfiguracion()
 
     End Sub
 

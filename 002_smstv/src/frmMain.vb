@@ -59,6 +59,9 @@ Public Class frmMain
     Dim MensajesDirectos As New SortedList
     Dim MensajesAntiguos As New SortedList
     Dim Publicidad As New SortedList
+    ' Held by the queue loaders, which run on their own threads, and while a text is chosen, so a
+    ' queue is never rebuilt while it is read.
+    Private ReadOnly colas As New Object
     Dim Window As Ventana
     Dim msgServer As New clsGetSMS
     Dim lastMessage As Long = 0
@@ -171,45 +174,49 @@ Public Class frmMain
         End If
     End Function
     Public Sub loadMensajesFijos()
-        MensajesFijos = New SortedList
-        If Configuracion.hayGanchos Then
-            Dim unGancho As Gancho
-            Dim listaGanchos As New Ganchos(idWindow)
-            For Each unGancho In listaGanchos
-                MensajesFijos.Add(CStr(unGancho.DR.Item("idgancho")), unGancho)
-            Next
-        End If
+        SyncLock colas
+            MensajesFijos = New SortedList
+            If Configuracion.hayGanchos Then
+                Dim unGancho As Gancho
+                Dim listaGanchos As New Ganchos(idWindow)
+                For Each unGancho In listaGanchos
+                    MensajesFijos.Add(CStr(unGancho.DR.Item("idgancho")), unGancho)
+                Next
+            End If
+        End SyncLock
     End Sub
     Public Sub loadMensajesDirectos()
-        MensajesDirectos = New SortedList
-        Dim db As New clsBBDD
-        Dim ds As DataSet = db.Consulta("Select * from mensajes where idwindow= " & idWindow & " and movil Not in (select movil from listanegra) AND aparecido=false order by codsms")
-        If ds Is Nothing Then Exit Sub
-        If ds.Tables(0).Rows.Count >= Configuracion.TiempoVueltaActividad Then
-            FLastPublicidad = Now
-            VerControl = True
-        End If
-        Dim dr As DataRow, m As Mensaje
-        For Each dr In ds.Tables(0).Rows
-            m = New Mensaje
-            m.codigo = dr("codsms")
-            m.mensaje = dr("mensaje")
-            m.movil = dr("movil")
-            m.fecha = dr("fecha")
-            m.id = dr("idmensaje")
-            If CDbl(m.codigo) = 0 Then
-                Try
-                    'mensaje directo
-                    MensajesDirectos.Add(CStr(CDbl(m.id) * -1), m)
-                Catch
-                End Try
-            Else
-                Try
-                    MensajesDirectos.Add(m.codigo, m)
-                Catch
-                End Try
+        SyncLock colas
+            MensajesDirectos = New SortedList
+            Dim db As New clsBBDD
+            Dim ds As DataSet = db.Consulta("Select * from mensajes where idwindow= " & idWindow & " and movil Not in (select movil from listanegra) AND aparecido=false order by codsms")
+            If ds Is Nothing Then Exit Sub
+            If ds.Tables(0).Rows.Count >= Configuracion.TiempoVueltaActividad Then
+                FLastPublicidad = Now
+                VerControl = True
             End If
-        Next
+            Dim dr As DataRow, m As Mensaje
+            For Each dr In ds.Tables(0).Rows
+                m = New Mensaje
+                m.codigo = dr("codsms")
+                m.mensaje = dr("mensaje")
+                m.movil = dr("movil")
+                m.fecha = dr("fecha")
+                m.id = dr("idmensaje")
+                If CDbl(m.codigo) = 0 Then
+                    Try
+                        'mensaje directo
+                        MensajesDirectos.Add(CStr(CDbl(m.id) * -1), m)
+                    Catch
+                    End Try
+                Else
+                    Try
+                        MensajesDirectos.Add(m.codigo, m)
+                    Catch
+                    End Try
+                End If
+            Next
+        End SyncLock
     End Sub
     Public Sub loadMensajesDirectosComprobar()
         Dim db As New clsBBDD
@@ -229,34 +236,36 @@ Public Class frmMain
 
     End Sub
     Public Sub loadMensajesAntiguos()
-        MensajesAntiguos = New SortedList
-        Dim db As New clsBBDD
-        Dim ds As DataSet = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow= " & _
-                                          idWindow & " and " & _
-                                          "aparecido=true AND movil Not in (select movil from listanegra)" & _
-                                          " order by codsms desc")
-        If ds Is Nothing Then Exit Sub
-        Dim dr As DataRow, m As Mensaje
-        For Each dr In ds.Tables(0).Rows
-            m = New Mensaje
-            m.codigo = dr("codsms")
-            m.mensaje = dr("mensaje")
-            m.movil = dr("movil")
-            m.fecha = dr("fecha")
-            m.id = dr("idmensaje")
-            If CDbl(m.codigo) = 0 Then
-                Try
-                    'mensaje directo
-                    MensajesAntiguos.Add(m.id, m)
-                Catch
-                End Try
-            Else
-                Try
-                    MensajesAntiguos.Add(m.codigo, m)
-                Catch
-                End Try
-            End If
-        Next
+        SyncLock colas
+            MensajesAntiguos = New SortedList
+            Dim db As New clsBBDD
+            Dim ds As DataSet = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow= " & _
+                                              idWindow & " and " & _
+                                              "aparecido=true AND movil Not in (select movil from listanegra)" & _
+                                              " order by codsms desc")
+            If ds Is Nothing Then Exit Sub
+            Dim dr As DataRow, m As Mensaje
+            For Each dr In ds.Tables(0).Rows
+                m = New Mensaje
+                m.codigo = dr("codsms")
+                m.mensaje = dr("mensaje")
+                m.movil = dr("movil")
+                m.fecha = dr("fecha")
+                m.id = dr("idmensaje")
+                If CDbl(m.codigo) = 0 Then
+                    Try
+                        'mensaje directo
+                        MensajesAntiguos.Add(m.id, m)
+                    Catch
+                    End Try
+                Else
+                    Try
+                        MensajesAntiguos.Add(m.codigo, m)
+                    Catch
+                    End Try
+                End If
+            Next
+        End SyncLock
     End Sub
     Public Sub loadMensajesServer()
         Dim m As Mensaje, recibidos As libsmstv.Mensajes = msgServer.getSMS(Configuracion.UserSMS, Configuracion.PassSMS, Configuracion.TagSMS, lastMessage, 10, Configuracion.iniciarMensaje)
@@ -275,7 +284,7 @@ Public Class frmMain
                 Dim m2 As New clsMensajeServer(0)
                 'esto es para evitar que vuelvan a aparecer
                 Dim ds3 As DataSet = db.Consulta("select count(codsms) from mensajes where codsms=""" & Replace(m.codigo, """", """""") & """")
-                If ds3.Tables(0).Rows(0).Item(0) = 0 Then
+                If ds3 IsNot Nothing AndAlso ds3.Tables(0).Rows(0).Item(0) = 0 Then
                     m2.DR("idwindow") = idWindow
                     m2.DR("codsms") = m.codigo
                     m2.DR("mensaje") = m.mensaje
@@ -406,13 +415,15 @@ Public Class frmMain
         Return tmp.Trim
     End Function
     Public Sub loadPublicidad()
-        Publicidad = New SortedList
-        If Configuracion.hayPublicidad Then
-            Dim anuncio As libsmstv.publicidad, anuncios As New publicidads(idWindow)
-            For Each anuncio In anuncios
-                Publicidad.Add(CStr(anuncio.DR.Item("idPublicidad")), anuncio)
-            Next
-        End If
+        SyncLock colas
+            Publicidad = New SortedList
+            If Configuracion.hayPublicidad Then
+                Dim anuncio As libsmstv.publicidad, anuncios As New publicidads(idWindow)
+                For Each anuncio In anuncios
+                    Publicidad.Add(CStr(anuncio.DR.Item("idPublicidad")), anuncio)
+                Next
+            End If
+        End SyncLock
     End Sub
     Private Sub mostrar(ByVal texto As String)
         Me.UsrTexto1.mostrar(texto, Configuracion.FontSize, Configuracion.FontName, Configuracion.FontColor, IIf(Configuracion.FontIsBold, Drawing.FontStyle.Bold, Nothing), Configuracion.BackImage, Configuracion.BackColor1, Configuracion.BackColor2, 0, Configuracion.leftText, Configuracion.textLogo, Configuracion.TextPie, Configuracion.FontSizeLogo, Configuracion.FontSizePie, Configuracion.FontColorLogo)
@@ -429,8 +440,8 @@ Public Class frmMain
     End Function
     Private Sub Timer1_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
         Timer1.Enabled = False
-        Dim h As New Threading.Thread(AddressOf Refrescar)
-        h.Start()
+        ' On the form's thread, as Refrescar sets its controls; refrescarColas still fetches on its own.
+        Refrescar()
     End Sub
     Private Sub refrescarColas()
         loadMensajesServer()
@@ -438,114 +449,116 @@ Public Class frmMain
         Timer1.Enabled = True
     End Sub
     Private Sub tmPresentText_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmPresentText.Elapsed
-        Application.DoEvents()
-        tmPresentText.Enabled = False
-        tmPresentText.Interval = (1000 * Configuracion.Delay)
-        If Configuracion.TiempoInactividad = 0 Then VerControl = True
-        VerControl = VerControl And MostrarTextos
-        Me.UsrTexto1.Visible = VerControl
-        If Publicidad.Count > 0 And VerControl Then
-            If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublidicad Then
-                FLastPublicidad = Now
-                Dim i As String
-                Dim p As libsmstv.publicidad
-                For Each i In Publicidad.Keys
-                    p = Publicidad.Item(i)
-                    mostrarPublicidad(p.DR.Item("publicidad"))
-                    If p.DR.Item("delay") > 0 Then
-                        tmPresentText.Interval = 1000 * p.DR.Item("delay")
-                    End If
-                    Publicidad.Remove(i)
-                    tmPresentText.Enabled = True
-                    Exit Sub
-                Next
-            End If
-        Else
-            Dim h As New Threading.Thread(AddressOf loadPublicidad)
-            h.Start()
-        End If
-        If MensajesDirectos.Count > 0 And VerControl Then
-            Dim i As String
-            Dim m As Mensaje
-            For Each i In MensajesDirectos.Keys
-                m = MensajesDirectos.Item(i)
-                Dim db As New clsBBDD
-                'esto es  para evitar que vuelvan a aparecer
-                Dim ds3 As dataset2 = db.Consulta("select * from mensajes where idmensaje=" & m.id)
-                ds3.Tables(0).Rows(0)("aparecido") = True
-                ds3.Tables(0).Rows(0)("fechaenvio") = Now
-                'todo bien pues guardamos el resto de datos
-                ds3.DB.Actualizar()
-                Dim str As String = ""
-                If Configuracion.verMovil Then str = m.movil & " - "
-                If Configuracion.verFecha Then str = m.fecha & " - " & str
-                mostrar(str & FiltrarMensaje(m.mensaje, "999666555544433"))
-                m = Nothing
-                MensajesDirectos.Remove(i)
-                tmPresentText.Enabled = True
-                fLastMensajeDirecto = Now
-                Exit Sub
-            Next
-        Else
-            If DateDiff(DateInterval.Second, fLastMensajeDirecto, Now) > Configuracion.TiempoInactividad And Configuracion.TiempoInactividad > 0 Then
-                Me.UsrTexto1.Visible = False
-                VerControl = False
-            End If
-            'EN ULTIMO CASO SI HUBIERA ALGUNO YA QUE PUEDE SER UNO AUN NO ENVIADO
-            Dim db As New clsBBDD
-            Dim ds3 As dataset2 = db.Consulta("Select * from mensajes where aparecido=false order by codsms")
-            If ds3 Is Nothing Then Exit Sub
-            If ds3.Tables(0).Rows.Count > 0 Then
-
-                loadMensajesDirectos()
-            End If
-        End If
-        If DebeAparecerGancho() And VerControl Then
-            'aqui miramos a ver si tenemos gancho
-            If MensajesFijos.Count > 0 Then
-                Dim i As String
-                Dim h As Gancho
-                For Each i In MensajesFijos.Keys
-                    h = New Gancho(CLng(i))
-                    If h.DR.Item("delay") > 0 Then
-                        tmPresentText.Interval = 1000 * h.DR.Item("delay")
-                    End If
-                    mostrar(h.DR.Item("mensaje"))
-                    h = Nothing
-                    MensajesFijos.Remove(i)
-                    tmPresentText.Enabled = True
-                    Exit Sub
-                Next
+        SyncLock colas
+            Application.DoEvents()
+            tmPresentText.Enabled = False
+            tmPresentText.Interval = (1000 * Configuracion.Delay)
+            If Configuracion.TiempoInactividad = 0 Then VerControl = True
+            VerControl = VerControl And MostrarTextos
+            Me.UsrTexto1.Visible = VerControl
+            If Publicidad.Count > 0 And VerControl Then
+                If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublidicad Then
+                    FLastPublicidad = Now
+                    Dim i As String
+                    Dim p As libsmstv.publicidad
+                    For Each i In Publicidad.Keys
+                        p = Publicidad.Item(i)
+                        mostrarPublicidad(p.DR.Item("publicidad"))
+                        If p.DR.Item("delay") > 0 Then
+                            tmPresentText.Interval = 1000 * p.DR.Item("delay")
+                        End If
+                        Publicidad.Remove(i)
+                        tmPresentText.Enabled = True
+                        Exit Sub
+                    Next
+                End If
             Else
-                contadorMensajesFijos += 1
-                Dim h As New Threading.Thread(AddressOf loadMensajesFijos)
+                Dim h As New Threading.Thread(AddressOf loadPublicidad)
                 h.Start()
             End If
-        Else
-            If (MensajesAntiguos.Count > 0 And VerControl) Then
-                Dim i As String, m As Mensaje
-                For Each i In MensajesAntiguos.Keys
-                    m = MensajesAntiguos.Item(i)
+            If MensajesDirectos.Count > 0 And VerControl Then
+                Dim i As String
+                Dim m As Mensaje
+                For Each i In MensajesDirectos.Keys
+                    m = MensajesDirectos.Item(i)
+                    Dim db As New clsBBDD
+                    'esto es  para evitar que vuelvan a aparecer
+                    Dim ds3 As dataset2 = db.Consulta("select * from mensajes where idmensaje=" & m.id)
+                    ds3.Tables(0).Rows(0)("aparecido") = True
+                    ds3.Tables(0).Rows(0)("fechaenvio") = Now
+                    'todo bien pues guardamos el resto de datos
+                    ds3.DB.Actualizar()
                     Dim str As String = ""
-                    If Configuracion.verMovil Then str = m.movil & " - " & str
+                    If Configuracion.verMovil Then str = m.movil & " - "
                     If Configuracion.verFecha Then str = m.fecha & " - " & str
-                    mostrar(str & FiltrarMensaje(m.mensaje, m.movil))
+                    mostrar(str & FiltrarMensaje(m.mensaje, "999666555544433"))
                     m = Nothing
-                    MensajesAntiguos.Remove(i)
+                    MensajesDirectos.Remove(i)
                     tmPresentText.Enabled = True
+                    fLastMensajeDirecto = Now
                     Exit Sub
                 Next
             Else
-                contadorMensajesAntiguos += 1
-                Dim h As New Threading.Thread(AddressOf loadMensajesAntiguos)
+                If DateDiff(DateInterval.Second, fLastMensajeDirecto, Now) > Configuracion.TiempoInactividad And Configuracion.TiempoInactividad > 0 Then
+                    Me.UsrTexto1.Visible = False
+                    VerControl = False
+                End If
+                'EN ULTIMO CASO SI HUBIERA ALGUNO YA QUE PUEDE SER UNO AUN NO ENVIADO
+                Dim db As New clsBBDD
+                Dim ds3 As dataset2 = db.Consulta("Select * from mensajes where aparecido=false order by codsms")
+                If ds3 Is Nothing Then Exit Sub
+                If ds3.Tables(0).Rows.Count > 0 Then
 
-                h.Start()
+                    loadMensajesDirectos()
+                End If
             End If
-        End If
+            If DebeAparecerGancho() And VerControl Then
+                'aqui miramos a ver si tenemos gancho
+                If MensajesFijos.Count > 0 Then
+                    Dim i As String
+                    Dim h As Gancho
+                    For Each i In MensajesFijos.Keys
+                        h = New Gancho(CLng(i))
+                        If h.DR.Item("delay") > 0 Then
+                            tmPresentText.Interval = 1000 * h.DR.Item("delay")
+                        End If
+                        mostrar(h.DR.Item("mensaje"))
+                        h = Nothing
+                        MensajesFijos.Remove(i)
+                        tmPresentText.Enabled = True
+                        Exit Sub
+                    Next
+                Else
+                    contadorMensajesFijos += 1
+                    Dim h As New Threading.Thread(AddressOf loadMensajesFijos)
+                    h.Start()
+                End If
+            Else
+                If (MensajesAntiguos.Count > 0 And VerControl) Then
+                    Dim i As String, m As Mensaje
+                    For Each i In MensajesAntiguos.Keys
+                        m = MensajesAntiguos.Item(i)
+                        Dim str As String = ""
+                        If Configuracion.verMovil Then str = m.movil & " - " & str
+                        If Configuracion.verFecha Then str = m.fecha & " - " & str
+                        mostrar(str & FiltrarMensaje(m.mensaje, m.movil))
+                        m = Nothing
+                        MensajesAntiguos.Remove(i)
+                        tmPresentText.Enabled = True
+                        Exit Sub
+                    Next
+                Else
+                    contadorMensajesAntiguos += 1
+                    Dim h As New Threading.Thread(AddressOf loadMensajesAntiguos)
 
-        If VerControl Then mostrar(Configuracion.textDefault)
+                    h.Start()
+                End If
+            End If
 
-        tmPresentText.Enabled = True
+            If VerControl Then mostrar(Configuracion.textDefault)
+
+            tmPresentText.Enabled = True
+        End SyncLock
     End Sub
     Private Function DebeAparecerGancho() As Boolean
         If Configuracion.porcentGancho = 2 Then Return False

@@ -70,6 +70,9 @@ Public Class frmMainScroll
     Private MensajesDirectos As New SortedList
     Private MensajesAntiguos As New SortedList
     Private Publicidad As New SortedList
+    ' Held by the queue loaders, which run on their own threads, and while Caputer reads the
+    ' queues, so a queue is never rebuilt while it is read.
+    Private ReadOnly colas As New Object
     Private Window As Ventana
     Private msgServer As New clsGetSMS
     Private lastMessage As Long = 0
@@ -211,62 +214,66 @@ Public Class frmMainScroll
     End Function
 
     Public Sub loadMensajesFijos()
-        Me.MensajesFijos = New SortedList
-        If Me.Configuracion.hayGanchos Then
-            Dim Ganchos As New libsmstv.Ganchos(1)
-            For Each _gancho As Gancho In Ganchos
-                If Not Me.MensajesFijos.ContainsKey(CStr(_gancho.DR("idgancho"))) Then Me.MensajesFijos.Add(CStr(_gancho.DR("idgancho")), _gancho)
-            Next
-        End If
+        SyncLock colas
+            Me.MensajesFijos = New SortedList
+            If Me.Configuracion.hayGanchos Then
+                Dim Ganchos As New libsmstv.Ganchos(1)
+                For Each _gancho As Gancho In Ganchos
+                    If Not Me.MensajesFijos.ContainsKey(CStr(_gancho.DR("idgancho"))) Then Me.MensajesFijos.Add(CStr(_gancho.DR("idgancho")), _gancho)
+                Next
+            End If
+        End SyncLock
     End Sub
 
     Public Sub loadMensajesDirectos()
-        Me.MensajesDirectos = New SortedList
-        Dim bbdd As New clsBBDD
+        SyncLock colas
+            Me.MensajesDirectos = New SortedList
+            Dim bbdd As New clsBBDD
 
-        Dim query As String
-        Dim row As DataRow
-        query = "Select * from mensajes where movil Not in (select movil from listanegra) AND aparecido=false order by codsms"
-        Dim ds As DataSet
-        ds = bbdd.Consulta(query)
+            Dim query As String
+            Dim row As DataRow
+            query = "Select * from mensajes where movil Not in (select movil from listanegra) AND aparecido=false order by codsms"
+            Dim ds As DataSet
+            ds = bbdd.Consulta(query)
 
-        If ds Is Nothing Then
-            Exit Sub
-        End If
-
-        ' Waking rule: enough unread rows (TiempoVueltaActividad or more) re-enable display and
-        ' restart the advertising interval. With 0, any query result re-enables display.
-        If ds.Tables(0).Rows.Count >= Me.Configuracion.TiempoVueltaActividad Then
-            Me.FLastPublicidad = Now
-            Me.VerControl = True
-        End If
-
-
-        Dim M As Mensaje
-        For Each row In ds.Tables(0).Rows
-            M = New Mensaje
-            M.codigo = row("codsms")
-            M.mensaje = row("mensaje")
-            M.movil = row("movil")
-            M.fecha = row("fecha")
-            M.id = row("idmensaje")
-            If CDbl(M.codigo) = 0 Then
-                Try
-                    ' Rows without a server code are keyed by their negated id, so they cannot
-                    ' clash with server codes. Keys are strings, so the SortedList orders them as
-                    ' text: "10" comes before "9".
-                    If Not Me.MensajesDirectos.ContainsKey(CStr(CDbl(M.id) * -1)) Then Me.MensajesDirectos.Add(CStr(CDbl(M.id) * -1), M)
-
-                Catch
-                End Try
-            Else
-                Try
-                    If Not Me.MensajesDirectos.ContainsKey(M.codigo) Then Me.MensajesDirectos.Add(M.codigo, M)
-                Catch
-                End Try
+            If ds Is Nothing Then
+                Exit Sub
             End If
 
-        Next
+            ' Waking rule: enough unread rows (TiempoVueltaActividad or more) re-enable display and
+            ' restart the advertising interval. With 0, any query result re-enables display.
+            If ds.Tables(0).Rows.Count >= Me.Configuracion.TiempoVueltaActividad Then
+                Me.FLastPublicidad = Now
+                Me.VerControl = True
+            End If
+
+
+            Dim M As Mensaje
+            For Each row In ds.Tables(0).Rows
+                M = New Mensaje
+                M.codigo = row("codsms")
+                M.mensaje = row("mensaje")
+                M.movil = row("movil")
+                M.fecha = row("fecha")
+                M.id = row("idmensaje")
+                If CDbl(M.codigo) = 0 Then
+                    Try
+                        ' Rows without a server code are keyed by their negated id, so they cannot
+                        ' clash with server codes. Keys are strings, so the SortedList orders them as
+                        ' text: "10" comes before "9".
+                        If Not Me.MensajesDirectos.ContainsKey(CStr(CDbl(M.id) * -1)) Then Me.MensajesDirectos.Add(CStr(CDbl(M.id) * -1), M)
+
+                    Catch
+                    End Try
+                Else
+                    Try
+                        If Not Me.MensajesDirectos.ContainsKey(M.codigo) Then Me.MensajesDirectos.Add(M.codigo, M)
+                    Catch
+                    End Try
+                End If
+
+            Next
+        End SyncLock
     End Sub
 
     Public Sub loadMensajesDirectosComprobar()
@@ -298,41 +305,43 @@ Public Class frmMainScroll
     End Sub
 
     Public Sub loadMensajesAntiguos()
-        Me.MensajesAntiguos = New SortedList
-        Dim bbdd As New clsBBDD
+        SyncLock colas
+            Me.MensajesAntiguos = New SortedList
+            Dim bbdd As New clsBBDD
 
-        Dim query As String
-        Dim row As DataRow
-        ' Takes the MinAntiguioMensaje newest shown messages from senders not on the blacklist.
-        ' These are used as filler when nothing new is waiting.
-        query = "Select top " & Me.Configuracion.MinAntiguioMensaje & " * from mensajes where aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc"
-        Dim ds As DataSet
-        ds = bbdd.Consulta(query)
+            Dim query As String
+            Dim row As DataRow
+            ' Takes the MinAntiguioMensaje newest shown messages from senders not on the blacklist.
+            ' These are used as filler when nothing new is waiting.
+            query = "Select top " & Me.Configuracion.MinAntiguioMensaje & " * from mensajes where aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc"
+            Dim ds As DataSet
+            ds = bbdd.Consulta(query)
 
-        If ds Is Nothing Then Exit Sub
+            If ds Is Nothing Then Exit Sub
 
-        Dim M As Mensaje
-        For Each row In ds.Tables(0).Rows
-            M = New Mensaje
-            M.codigo = row("codsms")
-            M.mensaje = row("mensaje")
-            M.movil = row("movil")
-            M.fecha = row("fecha")
-            M.id = row("idmensaje")
-            If CDbl(M.codigo) = 0 Then
-                Try
-                    If Not Me.MensajesAntiguos.ContainsKey(M.id) Then Me.MensajesAntiguos.Add(M.id, M)
-                Catch
-                End Try
-            Else
-                Try
-                    If Not Me.MensajesAntiguos.ContainsKey(M.codigo) Then Me.MensajesAntiguos.Add(M.codigo, M)
-                Catch
-                End Try
-            End If
+            Dim M As Mensaje
+            For Each row In ds.Tables(0).Rows
+                M = New Mensaje
+                M.codigo = row("codsms")
+                M.mensaje = row("mensaje")
+                M.movil = row("movil")
+                M.fecha = row("fecha")
+                M.id = row("idmensaje")
+                If CDbl(M.codigo) = 0 Then
+                    Try
+                        If Not Me.MensajesAntiguos.ContainsKey(M.id) Then Me.MensajesAntiguos.Add(M.id, M)
+                    Catch
+                    End Try
+                Else
+                    Try
+                        If Not Me.MensajesAntiguos.ContainsKey(M.codigo) Then Me.MensajesAntiguos.Add(M.codigo, M)
+                    Catch
+                    End Try
+                End If
 
-        Next
+            Next
 
+        End SyncLock
     End Sub
 
     Public Sub loadMensajesServer()
@@ -358,7 +367,7 @@ Public Class frmMainScroll
                 ' Inserts a server message only if its code is not stored yet; quotes in the code
                 ' are doubled for the query.
                 _dr = _bbdd.Consulta("select count(codsms) from mensajes where codsms=""" & Replace(M.codigo, """", """""") & """")
-                If _dr.Tables(0).Rows(0).Item(0) = 0 Then
+                If _dr IsNot Nothing AndAlso _dr.Tables(0).Rows(0).Item(0) = 0 Then
                     _MensajeServer.DR("idwindow") = 1
                     _MensajeServer.DR("codsms") = M.codigo
                     _MensajeServer.DR("mensaje") = M.mensaje
@@ -521,14 +530,16 @@ Public Class frmMainScroll
 
 
     Public Sub loadPublicidad()
-        Me.Publicidad = New SortedList
-        If Me.Configuracion.hayPublicidad Then
-            Dim Publicidad As New libsmstv.publicidads(1)
-            For Each PublicidadRown As libsmstv.publicidad In Publicidad
-                If Not Me.Publicidad.ContainsKey(CStr(PublicidadRown.DR("idPublicidad"))) Then Me.Publicidad.Add(CStr(PublicidadRown.DR("idPublicidad")), PublicidadRown)
-            Next
-        End If
+        SyncLock colas
+            Me.Publicidad = New SortedList
+            If Me.Configuracion.hayPublicidad Then
+                Dim Publicidad As New libsmstv.publicidads(1)
+                For Each PublicidadRown As libsmstv.publicidad In Publicidad
+                    If Not Me.Publicidad.ContainsKey(CStr(PublicidadRown.DR("idPublicidad"))) Then Me.Publicidad.Add(CStr(PublicidadRown.DR("idPublicidad")), PublicidadRown)
+                Next
+            End If
 
+        End SyncLock
     End Sub
 #End Region
 
@@ -580,8 +591,8 @@ Public Class frmMainScroll
     ''' </summary>
     Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
         Me.Timer1.Enabled = False
-        Dim t As New System.Threading.Thread(AddressOf Me.Refrescar)
-        t.Start()
+        ' On the form's thread, as Refrescar sets its controls; refrescarColas still fetches on its own.
+        Me.Refrescar()
     End Sub
     Private Sub refrescarColas()
         Me.loadMensajesServer()
@@ -599,145 +610,147 @@ Public Class frmMainScroll
     ''' something exits at once.
     ''' </summary>
     Private Sub Caputer()
-        Application.DoEvents()
-        If Me.Configuracion.TiempoInactividad = 0 Then
-            Me.VerControl = 1
-        End If
-        ' TiempoInactividad 0 means the screen never goes idle. Either way, nothing is added
-        ' unless MostrarTextos is set.
-        Me.VerControl = Me.VerControl And Me.MostrarTextos
-
-        If Me.Publicidad.Count > 0 And Me.VerControl Then
-            ' DateDiff counts minute boundaries and the test is strict, so with MinPublidicad 5 an
-            ' ad waits until 6 boundaries have passed.
-            If DateDiff(DateInterval.Minute, Me.FLastPublicidad, Now) > Me.Configuracion.MinPublidicad Then
-                Me.FLastPublicidad = Now
-                Dim key As String
-                Dim p As publicidad
-                For Each key In Me.Publicidad.Keys
-                    p = Me.Publicidad(key)
-                    Me.mostrar(p.DR("publicidad"), True)
-                    Me.Publicidad.Remove(key)
-                    ' Exit Sub must follow Remove: going on with the loop over a SortedList that
-                    ' has just changed would throw.
-                    Exit Sub
-                Next
+        SyncLock colas
+            Application.DoEvents()
+            If Me.Configuracion.TiempoInactividad = 0 Then
+                Me.VerControl = 1
             End If
+            ' TiempoInactividad 0 means the screen never goes idle. Either way, nothing is added
+            ' unless MostrarTextos is set.
+            Me.VerControl = Me.VerControl And Me.MostrarTextos
 
-        Else
-            Dim t As New System.Threading.Thread(AddressOf loadPublicidad)
-            t.Start()
-        End If
-
-        If Me.MensajesDirectos.Count > 0 And Me.VerControl Then
-            Dim key As String
-            Dim M As Mensaje
-            For Each key In Me.MensajesDirectos.Keys
-                M = Me.MensajesDirectos(key)
-                Dim bbdd As New clsBBDD
-                Dim ds As dataset2
-
-                ' The message is marked as shown, with the send time, before it is displayed, so a
-                ' later reload of the queue skips it.
-                ds = bbdd.Consulta("select * from mensajes where idmensaje=" & CLng(Val(M.id)))
-                ds.Tables(0).Rows(0)("aparecido") = True
-                ds.Tables(0).Rows(0)("fechaenvio") = Now
-                ds.DB.Actualizar()
-
-                Dim text As String = ""
-                If Me.Configuracion.verMovil Then
-                    text = M.movil & " - "
+            If Me.Publicidad.Count > 0 And Me.VerControl Then
+                ' DateDiff counts minute boundaries and the test is strict, so with MinPublidicad 5 an
+                ' ad waits until 6 boundaries have passed.
+                If DateDiff(DateInterval.Minute, Me.FLastPublicidad, Now) > Me.Configuracion.MinPublidicad Then
+                    Me.FLastPublicidad = Now
+                    Dim key As String
+                    Dim p As publicidad
+                    For Each key In Me.Publicidad.Keys
+                        p = Me.Publicidad(key)
+                        Me.mostrar(p.DR("publicidad"), True)
+                        Me.Publicidad.Remove(key)
+                        ' Exit Sub must follow Remove: going on with the loop over a SortedList that
+                        ' has just changed would throw.
+                        Exit Sub
+                    Next
                 End If
-                If Me.Configuracion.verFecha Then
-                    text = M.fecha & " - " & text
-                End If
-                Me.mostrar(text & Me.FiltrarMensaje(M.mensaje, "999666555544433"), False)
-                M = Nothing
-                Me.MensajesDirectos.Remove(key)
-                Me.fLastMensajeDirecto = Now
-                Application.DoEvents()
-                Exit Sub
-            Next
-        Else
-            ' After TiempoInactividad seconds without a direct message, display stops.
-            ' loadMensajesDirectos turns it back on once enough pending rows exist.
-            If Me.Configuracion.TiempoInactividad > 0 AndAlso DateDiff(DateInterval.Second, Me.fLastMensajeDirecto, Now) > Me.Configuracion.TiempoInactividad Then
-                VerControl = False
-            End If
-            Dim bbdd As New clsBBDD
-            Dim ds As dataset2
-            Dim query As String
-            query = "Select * from mensajes where aparecido=false order by codsms"
-            ds = bbdd.Consulta(query)
 
-            If ds Is Nothing Then
-                Exit Sub
-            End If
-
-            If ds.Tables(0).Rows.Count > 0 Then
-                Dim t As New System.Threading.Thread(AddressOf loadMensajesDirectos)
+            Else
+                Dim t As New System.Threading.Thread(AddressOf loadPublicidad)
                 t.Start()
             End If
 
-        End If
-
-        If Me.DebeAparecerGancho() And Me.VerControl Then
-
-            If Me.MensajesFijos.Count > 0 Then
+            If Me.MensajesDirectos.Count > 0 And Me.VerControl Then
                 Dim key As String
-                For Each key In Me.MensajesFijos.Keys
-                    Application.DoEvents()
-                    Dim gancho As New Gancho(key)
-                    If gancho.DR("delay") > 0 Then
+                Dim M As Mensaje
+                For Each key In Me.MensajesDirectos.Keys
+                    M = Me.MensajesDirectos(key)
+                    Dim bbdd As New clsBBDD
+                    Dim ds As dataset2
+
+                    ' The message is marked as shown, with the send time, before it is displayed, so a
+                    ' later reload of the queue skips it.
+                    ds = bbdd.Consulta("select * from mensajes where idmensaje=" & CLng(Val(M.id)))
+                    ds.Tables(0).Rows(0)("aparecido") = True
+                    ds.Tables(0).Rows(0)("fechaenvio") = Now
+                    ds.DB.Actualizar()
+
+                    Dim text As String = ""
+                    If Me.Configuracion.verMovil Then
+                        text = M.movil & " - "
                     End If
-                    Me.mostrar(gancho.DR("mensaje"))
-                    gancho = Nothing
-                    Me.MensajesFijos.Remove(key)
-                    If Me.MensajesFijos.Count = 0 Then
-                        contadorMensajesFijos = contadorMensajesFijos + 1
-                        Dim t As New System.Threading.Thread(AddressOf loadMensajesFijos)
+                    If Me.Configuracion.verFecha Then
+                        text = M.fecha & " - " & text
+                    End If
+                    Me.mostrar(text & Me.FiltrarMensaje(M.mensaje, "999666555544433"), False)
+                    M = Nothing
+                    Me.MensajesDirectos.Remove(key)
+                    Me.fLastMensajeDirecto = Now
+                    Application.DoEvents()
+                    Exit Sub
+                Next
+            Else
+                ' After TiempoInactividad seconds without a direct message, display stops.
+                ' loadMensajesDirectos turns it back on once enough pending rows exist.
+                If Me.Configuracion.TiempoInactividad > 0 AndAlso DateDiff(DateInterval.Second, Me.fLastMensajeDirecto, Now) > Me.Configuracion.TiempoInactividad Then
+                    VerControl = False
+                End If
+                Dim bbdd As New clsBBDD
+                Dim ds As dataset2
+                Dim query As String
+                query = "Select * from mensajes where aparecido=false order by codsms"
+                ds = bbdd.Consulta(query)
+
+                If ds Is Nothing Then
+                    Exit Sub
+                End If
+
+                If ds.Tables(0).Rows.Count > 0 Then
+                    Dim t As New System.Threading.Thread(AddressOf loadMensajesDirectos)
+                    t.Start()
+                End If
+
+            End If
+
+            If Me.DebeAparecerGancho() And Me.VerControl Then
+
+                If Me.MensajesFijos.Count > 0 Then
+                    Dim key As String
+                    For Each key In Me.MensajesFijos.Keys
+                        Application.DoEvents()
+                        Dim gancho As New Gancho(key)
+                        If gancho.DR("delay") > 0 Then
+                        End If
+                        Me.mostrar(gancho.DR("mensaje"))
+                        gancho = Nothing
+                        Me.MensajesFijos.Remove(key)
+                        If Me.MensajesFijos.Count = 0 Then
+                            contadorMensajesFijos = contadorMensajesFijos + 1
+                            Dim t As New System.Threading.Thread(AddressOf loadMensajesFijos)
+                            t.Start()
+                        End If
+                        Exit Sub
+                    Next
+                Else
+                    contadorMensajesFijos = contadorMensajesFijos + 1
+                    Dim t As New System.Threading.Thread(AddressOf loadMensajesFijos)
+                    t.Start()
+                End If
+
+            ElseIf Me.MensajesAntiguos.Count > 0 And Me.VerControl Then
+
+
+                Dim key As String
+                For Each key In Me.MensajesAntiguos.Keys
+                    Application.DoEvents()
+                    Dim tmpMensaje As Mensaje = Me.MensajesAntiguos(key)
+                    Dim txt As String = ""
+                    If Me.Configuracion.verMovil Then
+                        txt = tmpMensaje.movil & " - " & txt
+                    End If
+                    If Me.Configuracion.verFecha Then
+                        txt = tmpMensaje.fecha & " - " & txt
+                    End If
+                    Me.mostrar(txt & Me.FiltrarMensaje(tmpMensaje.mensaje, tmpMensaje.movil), False)
+                    tmpMensaje = Nothing
+                    Me.MensajesAntiguos.Remove(key)
+                    If Me.MensajesAntiguos.Count = 0 Then
+                        contadorMensajesAntiguos = contadorMensajesAntiguos + 1
+                        Dim t As New System.Threading.Thread(AddressOf loadMensajesAntiguos)
                         t.Start()
                     End If
                     Exit Sub
                 Next
             Else
-                contadorMensajesFijos = contadorMensajesFijos + 1
-                Dim t As New System.Threading.Thread(AddressOf loadMensajesFijos)
+                contadorMensajesAntiguos = contadorMensajesAntiguos + 1
+                Dim t As New System.Threading.Thread(AddressOf loadMensajesAntiguos)
                 t.Start()
             End If
-
-        ElseIf Me.MensajesAntiguos.Count > 0 And Me.VerControl Then
-
-
-            Dim key As String
-            For Each key In Me.MensajesAntiguos.Keys
-                Application.DoEvents()
-                Dim tmpMensaje As Mensaje = Me.MensajesAntiguos(key)
-                Dim txt As String = ""
-                If Me.Configuracion.verMovil Then
-                    txt = tmpMensaje.movil & " - " & txt
-                End If
-                If Me.Configuracion.verFecha Then
-                    txt = tmpMensaje.fecha & " - " & txt
-                End If
-                Me.mostrar(txt & Me.FiltrarMensaje(tmpMensaje.mensaje, tmpMensaje.movil), False)
-                tmpMensaje = Nothing
-                Me.MensajesAntiguos.Remove(key)
-                If Me.MensajesAntiguos.Count = 0 Then
-                    contadorMensajesAntiguos = contadorMensajesAntiguos + 1
-                    Dim t As New System.Threading.Thread(AddressOf loadMensajesAntiguos)
-                    t.Start()
-                End If
-                Exit Sub
-            Next
-        Else
-            contadorMensajesAntiguos = contadorMensajesAntiguos + 1
-            Dim t As New System.Threading.Thread(AddressOf loadMensajesAntiguos)
-            t.Start()
-        End If
-        If Me.VerControl Then
-            Me.mostrar(Me.Configuracion.textDefault, False)
-        End If
+            If Me.VerControl Then
+                Me.mostrar(Me.Configuracion.textDefault, False)
+            End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -802,6 +815,7 @@ Public Class frmMainScroll
             End If
         Next
         Me.Panel1.Controls.Remove(controDelete)
+        If controDelete IsNot Nothing Then controDelete.Dispose()
         Me.Scroll.Enabled = True
 
         ' When the bottom of the newest text rises into view, Caputer appends the next item, so

@@ -246,7 +246,7 @@ Public Class frmScroll
                 Dim MensajeServer As New clsMensajeServer(0)
                 Dim ds As DataSet = bbdd.Consulta("select count(codsms) from mensajes where codsms=" & Chr(34) & Replace(Mensaje.codigo, Chr(34), Chr(34) & Chr(34)) & Chr(34))
                 'Si no existe lo insertamos
-                If ds.Tables(0).Rows(0).Item(0) = 0 Then
+                If ds IsNot Nothing AndAlso ds.Tables(0).Rows(0).Item(0) = 0 Then
                     MensajeServer.DR("idwindow") = idWindow
                     MensajeServer.DR("codsms") = Mensaje.codigo
                     MensajeServer.DR("mensaje") = Mensaje.mensaje
@@ -435,6 +435,7 @@ Public Class frmScroll
 
         If Not ctrToDele Is Nothing Then
             pnMensajes.Controls.Remove(ctrToDele)
+            ctrToDele.Dispose()
         End If
 
         If PosUltimoTexto < pnMensajes.Height Then
@@ -718,8 +719,8 @@ Public Class frmScroll
 
     Private Sub Timer1_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer1.Elapsed
         Timer1.Enabled = False
-        Dim newThread As New System.Threading.Thread(AddressOf RefrescarConfiguracion)
-        newThread.Start()
+        ' On the form's thread, as RefrescarConfiguracion sets its controls and filters.
+        RefrescarConfiguracion()
 
     End Sub
 
