@@ -203,7 +203,7 @@ Public Class frmMain
                 Dim db As New libsmstv.clsBBDD
                 For Each item In ListView1.SelectedItems
                     w = New libsmstv.Ventana(CLng(item.Tag))
-                    w.delete()
+                    If Not w.delete() Then MsgBox("Error, no se ha podido eliminar el perfil " & item.Text & ".", MsgBoxStyle.Critical, Text) : Continue For
 
                     ' After the window row is removed, its rows in the four dependent tables are
                     ' deleted by the same id.

@@ -413,7 +413,7 @@ Public Class usrWindow
 
                 ' Nothing reaches the database until this single update, after every field has
                 ' been set.
-                .update()
+                If Not .update() Then MsgBox("Error, no se han podido guardar los cambios del perfil.", vbCritical, "SMS Tv " + MelbetoName)
             End If
 
 

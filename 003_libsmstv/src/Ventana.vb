@@ -26,17 +26,17 @@ Public Class Ventana
         End Get
     End Property
 
-    Public Sub update()
+    Public Function update() As Boolean
         If EsNuevo Then
 
         End If
-        CType(vdr.Table.DataSet, dataset2).DB.Actualizar()
-    End Sub
+        Return CType(vdr.Table.DataSet, dataset2).DB.Actualizar()
+    End Function
 
-    Public Sub delete()
+    Public Function delete() As Boolean
         Dim vDs1 As dataset2
         vDs1 = vdr.Table.DataSet
         vdr.Delete()
-        vDs1.DB.Actualizar()
-    End Sub
+        Return vDs1.DB.Actualizar()
+    End Function
 End Class

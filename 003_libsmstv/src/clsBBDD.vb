@@ -88,14 +88,15 @@ Public Class clsBBDD
     End Function
 
     ''' <summary>
-    ''' Applies changes of the dataset from this object's latest query; exceptions are caught and
-    ''' not reported.
+    ''' Applies changes of the dataset from this object's latest query; exceptions are caught, and
+    ''' the result says whether the changes were written.
     ''' </summary>
-    Public Function Actualizar()
+    Public Function Actualizar() As Boolean
         Try
             da.Update(ds)
+            Return True
         Catch ex As Exception
-
+            Return False
         End Try
 
     End Function
