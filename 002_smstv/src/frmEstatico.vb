@@ -795,17 +795,20 @@ Public Class frmEstatico
             Rect = New RectangleF(0, 0, pnLogo.Width, pnLogo.Height)
         End If
 
-        e.Graphics.DrawString(Configuracion.textLogo, fuenteLogo, New SolidBrush(Configuracion.FontColorLogo), Rect)
-        If Configuracion.TextPie.Trim <> "" Then
-            Dim br As New SolidBrush(Configuracion.FontColorLogo)
-            Dim frontPie As New System.Drawing.Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Pixel)
-            Dim RectP As New RectangleF(0, pnLogo.Height - Configuracion.FontSizePie * 1.3, pnLogo.Width, pnLogo.Height)
+        Using br As New SolidBrush(Configuracion.FontColorLogo)
+            e.Graphics.DrawString(Configuracion.textLogo, fuenteLogo, br, Rect)
+            fuenteLogo.Dispose()
+            If Configuracion.TextPie.Trim <> "" Then
+                Using frontPie As New System.Drawing.Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Pixel)
+                    Dim RectP As New RectangleF(0, pnLogo.Height - Configuracion.FontSizePie * 1.3, pnLogo.Width, pnLogo.Height)
 
-            e.Graphics.DrawString(Configuracion.TextPie, frontPie, br, RectP)
-        End If
+                    e.Graphics.DrawString(Configuracion.TextPie, frontPie, br, RectP)
+                End Using
+            End If
+        End Using
         If errorConexion Then
             ' A 20 px red dot in the bottom-right corner marks that the last server fetch failed.
-            e.Graphics.FillEllipse(New System.Drawing.SolidBrush(Drawing.Color.Red), pnLogo.Width - 20, pnLogo.Height - 20, 20, 20)
+            e.Graphics.FillEllipse(Brushes.Red, pnLogo.Width - 20, pnLogo.Height - 20, 20, 20)
         End If
     End Sub
 

@@ -839,19 +839,22 @@ Public Class frmMainScroll
             miRect = New RectangleF(0, 0, Me.Panel2.Width, Me.Panel2.Height)
         End If
 
-        e.Graphics.DrawString(Configuracion.textLogo, fontLogo, New SolidBrush(Me.Configuracion.FontColorLogo), miRect)
+        Using solid As New SolidBrush(Me.Configuracion.FontColorLogo)
+            e.Graphics.DrawString(Configuracion.textLogo, fontLogo, solid, miRect)
+            fontLogo.Dispose()
 
 
-        If Me.Configuracion.TextPie.Trim <> "" Then
-            Dim solid As New SolidBrush(Me.Configuracion.FontColorLogo)
-            Dim font As New Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Pixel)
-            Dim miRect2 As New RectangleF(0, Me.Panel2.Height - Configuracion.FontSizePie * 1.3, Me.Panel2.Width, Me.Panel1.Height)
-            e.Graphics.DrawString(Configuracion.TextPie, font, solid, miRect2)
-        End If
+            If Me.Configuracion.TextPie.Trim <> "" Then
+                Using font As New Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Pixel)
+                    Dim miRect2 As New RectangleF(0, Me.Panel2.Height - Configuracion.FontSizePie * 1.3, Me.Panel2.Width, Me.Panel1.Height)
+                    e.Graphics.DrawString(Configuracion.TextPie, font, solid, miRect2)
+                End Using
+            End If
+        End Using
 
         If Me.errorConexion Then
             ' A 20-pixel red circle in the bottom-right corner signals the connection error.
-            e.Graphics.FillEllipse(New SolidBrush(Color.Red), Me.Panel2.Width - 20, Me.Panel2.Height - 20, 20, 20)
+            e.Graphics.FillEllipse(Brushes.Red, Me.Panel2.Width - 20, Me.Panel2.Height - 20, 20, 20)
         End If
     End Sub
 

@@ -700,19 +700,22 @@ Public Class frmScroll
             rectFStr = New RectangleF(0, 0, pnLogo.Width, pnLogo.Height)
         End If
 
-        e.Graphics.DrawString(Configuracion.textLogo, fontLogo, New SolidBrush(Configuracion.FontColorLogo), rectFStr)
+        Using SBPie As New SolidBrush(Configuracion.FontColorLogo)
+            e.Graphics.DrawString(Configuracion.textLogo, fontLogo, SBPie, rectFStr)
+            fontLogo.Dispose()
 
-        If Configuracion.TextPie.Trim <> "" Then
-            Dim rectFStrPie As RectangleF
-            Dim fontPie As Font
-            Dim SBPie As New SolidBrush(Configuracion.FontColorLogo)
-            fontPie = New Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Point)
-            rectFStrPie = New RectangleF(0, pnLogo.Height - (Configuracion.FontSizePie * 1.3), pnLogo.Width, pnLogo.Height)
-            e.Graphics.DrawString(Configuracion.TextPie, fontPie, SBPie, rectFStrPie)
+            If Configuracion.TextPie.Trim <> "" Then
+                Dim rectFStrPie As RectangleF
+                Dim fontPie As Font
+                fontPie = New Font(Configuracion.FontName, Configuracion.FontSizePie, FontStyle.Bold, GraphicsUnit.Point)
+                rectFStrPie = New RectangleF(0, pnLogo.Height - (Configuracion.FontSizePie * 1.3), pnLogo.Width, pnLogo.Height)
+                e.Graphics.DrawString(Configuracion.TextPie, fontPie, SBPie, rectFStrPie)
+                fontPie.Dispose()
 
-        End If
+            End If
+        End Using
         If errorConexion Then
-            e.Graphics.FillEllipse(New SolidBrush(Color.Red), pnLogo.Width - 20, pnLogo.Height - 20, 20, 20)
+            e.Graphics.FillEllipse(Brushes.Red, pnLogo.Width - 20, pnLogo.Height - 20, 20, 20)
         End If
 
     End Sub
