@@ -62,7 +62,8 @@ Public Class usrTexto
                 PictureBox1.Image = Image.FromFile(_FImage, True)
                 If anterior IsNot Nothing Then anterior.Dispose()
             Catch ex As Exception
-
+                ' An image that can't be read leaves no picture, not the previous one.
+                PictureBox1.Image = Nothing
             End Try
         Else
             PictureBox1.Image = Nothing
@@ -115,7 +116,8 @@ Public Class usrTexto
                 Label1.Visible = False
                 Panel1.Visible = False
             Catch ex As Exception
-
+                ' An image that can't be read leaves no picture, not the previous one.
+                PictureBox1.Image = Nothing
             End Try
         Else
             PictureBox1.Image = Nothing
