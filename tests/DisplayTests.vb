@@ -200,11 +200,15 @@ Public Class DisplayTests
         Dim foto As String = Path.Combine(carpeta, "foto.png"), clip As String = Path.Combine(carpeta, "clip.avi")
         Using b As New Drawing.Bitmap(8, 8) : b.Save(foto, Drawing.Imaging.ImageFormat.Png) : End Using
         File.WriteAllText(clip, "")
-        For Each m In {foto, clip}
-            Dim u As New Multimedia(0)
-            u.DR("idwindow") = id : u.DR("idtipo") = If(m = foto, 1, 2) : u.DR("ruta") = m
-            u.update()
-        Next
+        ' Stores the media of a window in this order, the png as an image and the rest as videos.
+        Dim guardar = Sub(ventana As Long, rutas() As String)
+                          For Each m In rutas
+                              Dim u As New Multimedia(0)
+                              u.DR("idwindow") = ventana : u.DR("idtipo") = If(m.EndsWith(".png"), 1, 2) : u.DR("ruta") = m
+                              u.update()
+                          Next
+                      End Sub
+        guardar(id, {foto, clip})
         Dim frm As New smstv.frmMultimedia
         frm.cargar(id, 640, 200, 1)
         frm.Show()
@@ -222,9 +226,7 @@ Public Class DisplayTests
         Assert.AreEqual({"imagen", "video " & clip, "imagen"}, vistos.ToArray())
 
         ' Only a video that can't be opened: it is tried again after the image time.
-        Dim roto As New Multimedia(0)
-        roto.DR("idwindow") = id + 1 : roto.DR("idtipo") = 2 : roto.DR("ruta") = Path.Combine(carpeta, "falta.avi")
-        roto.update()
+        guardar(id + 1, {Path.Combine(carpeta, "falta.avi")})
         frm = New smstv.frmMultimedia
         frm.cargar(id + 1, 640, 200, 1)
         frm.Dispose()
@@ -232,11 +234,7 @@ Public Class DisplayTests
         ' A video first plays to its end; loaded again it still goes on to the image once; stopped
         ' while a video plays, the image doesn't come.
         Call New clsBBDD().Consulta("delete from multimedia")
-        For Each m In {clip, foto}
-            Dim u As New Multimedia(0)
-            u.DR("idwindow") = id : u.DR("idtipo") = If(m = foto, 1, 2) : u.DR("ruta") = m
-            u.update()
-        Next
+        guardar(id, {clip, foto})
         frm = New smstv.frmMultimedia
         frm.cargar(id, 640, 200, 1)
         frm.Show()
