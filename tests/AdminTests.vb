@@ -38,15 +38,11 @@ Public Class AdminTests
         StringAssert.EndsWith("bdsmstv.mdb", f.txtBBDD.Text)
         f.Close()
 
-        ' The password dialog closed instead: the administration closes too.
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.OfType(Of frmSolicitarPassword)().FirstOrDefault(Function(x) x.Visible)
-                               If d IsNot Nothing Then d.BeginInvoke(New Action(AddressOf d.Close))
-                           End Sub
-        t.Start()
-        f = Abrir()
-        t.Dispose()
+        ' The password dialog closed instead, at once or after a wrong password: the administration closes too.
+        TestDb.Answering(Sub() f = Abrir(), "Cancelar")
+        Application.DoEvents()
+        Assert.IsFalse(f.Visible)
+        TestDb.Answering(Sub() f = Abrir(), "wrong", "OK", "Cancelar")
         Application.DoEvents()
         Assert.IsFalse(f.Visible)
     End Sub

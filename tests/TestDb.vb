@@ -66,11 +66,11 @@ Public Module TestDb
                                ' A file dialog takes the answer in its file name box.
                                Dim box As Control = f.Controls.OfType(Of TextBox).FirstOrDefault()
                                If box Is Nothing Then box = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                               If box IsNot Nothing AndAlso answer IsNot Nothing Then
+                               Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
+                               If b Is Nothing AndAlso box IsNot Nothing AndAlso answer IsNot Nothing Then
                                    box.Text = answer
-                                   Pulsar(f, If(CType(f.AcceptButton, Button), buttons.First(Function(b) b.Text = "OK" OrElse b.Text = "Open")))
+                                   Pulsar(f, If(CType(f.AcceptButton, Button), buttons.First(Function(x) x.Text = "OK" OrElse x.Text = "Open")))
                                Else
-                                   Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
                                    If b Is Nothing Then b = buttons.First()
                                    Pulsar(f, b)
                                End If

@@ -72,9 +72,6 @@ Public Class frmMain
 
     Private Sub cerrar()
         pasarAuth = False
-        ' Without the password the administration is not opened. The dialog is shown from Load,
-        ' so the window closes once Load has returned.
-        BeginInvoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -104,6 +101,10 @@ Public Class frmMain
         ' The first check uses an empty password, so a database without a password opens with no
         ' prompt. A rejection here shows no error message, only the password dialog.
         ChangePass("")
+        ' Without the password the administration is not opened. A dialog closed after a wrong
+        ' password sets the flag while the earlier one is still open, so it is checked once all
+        ' are gone, and the window closes once Load has returned.
+        If Not pasarAuth Then BeginInvoke(New MethodInvoker(AddressOf Close))
 
     End Sub
 

@@ -61,6 +61,7 @@ Public Class frmMainWindow
             c.save()
         End If
         ChangePass("")
+        If Not pasarAuth Then BeginInvoke(New MethodInvoker(AddressOf Close))
 
 
     End Sub
