@@ -14,16 +14,16 @@ Public Class MultiMedias
         Next
     End Sub
 
-    Public Function Add(ByVal objalarma As Multimedia) As Integer
-        Return (List.Add(objalarma))
+    Public Function Add(ByVal objMultimedia As Multimedia) As Integer
+        Return (List.Add(objMultimedia))
     End Function
 
-    Public Function Contains(ByVal objalarma As Multimedia) As Boolean
-        Return (List.Contains(objalarma))
+    Public Function Contains(ByVal objMultimedia As Multimedia) As Boolean
+        Return (List.Contains(objMultimedia))
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As Multimedia)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objMultimedia As Multimedia)
+        List.Insert(index, objMultimedia)
     End Sub
 
     Default Property Item(ByVal index As Integer) As Multimedia
@@ -35,8 +35,8 @@ Public Class MultiMedias
         End Set
     End Property
 
-    Public Sub Remove(ByVal objalarma As Multimedia)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objMultimedia As Multimedia)
+        List.Remove(objMultimedia)
     End Sub
 
 End Class

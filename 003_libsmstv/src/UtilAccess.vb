@@ -7,7 +7,7 @@ Imports JRO
 ''' esContraseña or ChangePassWord.
 ''' </summary>
 Public Class UtilAccess
-    Private Shared _Pardo As String
+    Private Shared _password As String
 
     Public Function ChangePassWord(ByVal newPass As String) As Boolean
         Dim strFileBCK As String
@@ -53,7 +53,7 @@ Public Class UtilAccess
             ' The password is changed by compacting. The source opens with the current
             ' password and the _tmp copy is written with newPass, for example data.mdb becomes
             ' data.mdb_tmp.
-            JRO.CompactDatabase("Data Source=" & conf.Read("pathbd") & ";Jet OLEDB:Database Password=" & _Pardo, "Data Source=" & strFileTMP & ";Jet OLEDB:Database Password=" & newPass)
+            JRO.CompactDatabase("Data Source=" & conf.Read("pathbd") & ";Jet OLEDB:Database Password=" & _password, "Data Source=" & strFileTMP & ";Jet OLEDB:Database Password=" & newPass)
         Catch
             MsgBox("Error al modificar la contraseña de la Base de Datos." & vbNewLine & _
                 "Verifique que la misma no este abierta en modo exclusivo." & vbNewLine & _
@@ -80,12 +80,12 @@ Public Class UtilAccess
         End Try
         Kill(strFileTMP)
         ' The stored password is replaced only after the new file is in place.
-        _Pardo = newPass
+        _password = newPass
         MsgBox("La contraseña a sido modificada con exito." & vbNewLine & "La aplicación se cerrará, para que surta efecto los cambios.", MsgBoxStyle.Information)
         Return (True)
     End Function
     Public Function getPass() As String
-        Return (_Pardo)
+        Return (_password)
     End Function
     ''' <summary>
     ''' Returns 0 and stores pass when the database opens with it. Otherwise returns the error
@@ -99,7 +99,7 @@ Public Class UtilAccess
               "Data Source=" & conf.Read("pathbd") & _
               ";Jet OLEDB:Database Password=" & pass & ";")
             dbConexion.Open()
-            _Pardo = pass
+            _password = pass
             dbConexion.Close()
             Return (0)
         Catch

@@ -14,14 +14,14 @@ Public Class Ventanas
         Next
     End Sub
 
-    Public Function Add(ByVal objalarma As Ventana) As Integer
-        Return (List.Add(objalarma))
+    Public Function Add(ByVal objVentana As Ventana) As Integer
+        Return (List.Add(objVentana))
     End Function
-    Public Function Contains(ByVal objalarma As Ventana) As Boolean
-        Return (List.Contains(objalarma))
+    Public Function Contains(ByVal objVentana As Ventana) As Boolean
+        Return (List.Contains(objVentana))
     End Function
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As Ventana)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objVentana As Ventana)
+        List.Insert(index, objVentana)
     End Sub
     Default Property Item(ByVal index As Integer) As Ventana
         Get
@@ -31,7 +31,7 @@ Public Class Ventanas
             List.Item(index) = Value
         End Set
     End Property
-    Public Sub Remove(ByVal objalarma As Ventana)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objVentana As Ventana)
+        List.Remove(objVentana)
     End Sub
 End Class

@@ -64,16 +64,16 @@ Public Class Filtros
 
     End Sub
 
-    Public Function Add(ByVal objalarma As Filtro) As Integer
-        Return List.Add(objalarma)
+    Public Function Add(ByVal objFiltro As Filtro) As Integer
+        Return List.Add(objFiltro)
     End Function
 
-    Public Function Contains(ByVal objalarma As Filtro) As Boolean
-        Return List.Contains(objalarma)
+    Public Function Contains(ByVal objFiltro As Filtro) As Boolean
+        Return List.Contains(objFiltro)
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As Filtro)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objFiltro As Filtro)
+        List.Insert(index, objFiltro)
     End Sub
 
     Default Public Property Item(ByVal index As Integer) As Filtro
@@ -85,8 +85,8 @@ Public Class Filtros
         End Set
     End Property
 
-    Public Sub Remove(ByVal objalarma As Filtro)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objFiltro As Filtro)
+        List.Remove(objFiltro)
     End Sub
 
 End Class

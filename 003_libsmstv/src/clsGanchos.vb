@@ -65,16 +65,16 @@ Public Class Ganchos
 
     End Sub
 
-    Public Function Add(ByVal objalarma As Gancho) As Integer
-        Return List.Add(objalarma)
+    Public Function Add(ByVal objGancho As Gancho) As Integer
+        Return List.Add(objGancho)
     End Function
 
-    Public Function Contains(ByVal objalarma As Gancho) As Boolean
-        Return List.Contains(objalarma)
+    Public Function Contains(ByVal objGancho As Gancho) As Boolean
+        Return List.Contains(objGancho)
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As Gancho)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objGancho As Gancho)
+        List.Insert(index, objGancho)
     End Sub
 
     Default Public Property Item(ByVal index As Integer) As Gancho
@@ -86,8 +86,8 @@ Public Class Ganchos
         End Set
     End Property
 
-    Public Sub Remove(ByVal objalarma As Gancho)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objGancho As Gancho)
+        List.Remove(objGancho)
     End Sub
 
 End Class

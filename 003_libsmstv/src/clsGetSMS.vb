@@ -1,8 +1,8 @@
 Public Class clsGetSMS
-    Dim x As clsHTTP
+    Dim http As clsHTTP
 
     Sub New()
-        x = New clsHTTP()
+        http = New clsHTTP()
     End Sub
 
     Function getSMS(ByVal user As String, ByVal pass As String, ByVal clave As String, ByVal lastMesagge As Long, ByVal nMensajes As Long, ByVal iniciarmensajes As String) As Mensajes
@@ -13,10 +13,10 @@ Public Class clsGetSMS
                     "&n_men=" + nMensajes.ToString + "&pila=1" + "&last=" + lastMesagge.ToString
         postparam = postparam & "&ver=" & Mid(iniciarmensajes, 1, 1)
         Dim contenido As String
-        Dim res As clsHTTP.TResultado = x.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
+        Dim res As clsHTTP.TResultado = http.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
         contenido = res.ContenidoWeb
 
-        If res.fallo = True Then 'connect erroor
+        If res.fallo = True Then ' connection error
             Return Nothing
         End If
 
@@ -26,13 +26,13 @@ Public Class clsGetSMS
         cols = Split(contenido, "<\MEN>")
         Dim m As Mensajes = New Mensajes
         For Each sms As String In cols
-            Dim fff() As String = Split(sms, "<\CAMP>")
-            If fff.Length > 4 Then
+            Dim campos() As String = Split(sms, "<\CAMP>")
+            If campos.Length > 4 Then
                 Dim mm As Mensaje = New Mensaje()
-                mm.codigo = fff(1)
-                mm.movil = fff(2)
-                mm.mensaje = fff(3)
-                mm.fecha = fff(4)
+                mm.codigo = campos(1)
+                mm.movil = campos(2)
+                mm.mensaje = campos(3)
+                mm.fecha = campos(4)
                 m.Add(mm)
             End If
         Next
@@ -58,7 +58,7 @@ Public Class clsGetSMS
         Dim contenido As String
 
         Try
-            Dim res As clsHTTP.TResultado = x.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
+            Dim res As clsHTTP.TResultado = http.RequestHTTP(url, clsHTTP.TPOST.PETICION_POST, postparam, 30000)
             contenido = res.ContenidoWeb
             If res.fallo = True Then
                 Return TError.Connect

@@ -63,16 +63,16 @@ Public Class ListasNegras
 
     End Sub
 
-    Public Function Add(ByVal objalarma As ListaNegra) As Integer
-        Return List.Add(objalarma)
+    Public Function Add(ByVal objListaNegra As ListaNegra) As Integer
+        Return List.Add(objListaNegra)
     End Function
 
-    Public Function Contains(ByVal objalarma As ListaNegra) As Boolean
-        Return List.Contains(objalarma)
+    Public Function Contains(ByVal objListaNegra As ListaNegra) As Boolean
+        Return List.Contains(objListaNegra)
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As ListaNegra)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objListaNegra As ListaNegra)
+        List.Insert(index, objListaNegra)
     End Sub
 
     Default Public Property Item(ByVal index As Integer) As ListaNegra
@@ -84,8 +84,8 @@ Public Class ListasNegras
         End Set
     End Property
 
-    Public Sub Remove(ByVal objalarma As ListaNegra)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objListaNegra As ListaNegra)
+        List.Remove(objListaNegra)
     End Sub
 
 End Class

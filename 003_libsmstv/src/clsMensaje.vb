@@ -62,16 +62,16 @@ End Class
 Public Class Mensajes
     Inherits CollectionBase
 
-    Public Function Add(ByVal objcontacto As Mensaje) As Integer
-        Return List.Add(objcontacto)
+    Public Function Add(ByVal objMensaje As Mensaje) As Integer
+        Return List.Add(objMensaje)
     End Function
 
-    Public Function Contains(ByVal objcontacto As Mensaje) As Boolean
-        Return List.Contains(objcontacto)
+    Public Function Contains(ByVal objMensaje As Mensaje) As Boolean
+        Return List.Contains(objMensaje)
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objcontacto As Mensaje)
-        List.Insert(index, objcontacto)
+    Public Sub Insert(ByVal index As Integer, ByVal objMensaje As Mensaje)
+        List.Insert(index, objMensaje)
     End Sub
 
     Default Public Property Item(ByVal index As Integer) As Mensaje
@@ -83,8 +83,8 @@ Public Class Mensajes
         End Set
     End Property
 
-    Public Sub Remove(ByVal objcontacto As Mensaje)
-        List.Remove(objcontacto)
+    Public Sub Remove(ByVal objMensaje As Mensaje)
+        List.Remove(objMensaje)
     End Sub
 
 End Class

@@ -15,16 +15,16 @@ Public Class publicidads
 
     End Sub
 
-    Public Function Add(ByVal objalarma As publicidad) As Integer
-        Return List.Add(objalarma)
+    Public Function Add(ByVal objPublicidad As publicidad) As Integer
+        Return List.Add(objPublicidad)
     End Function
 
-    Public Function Contains(ByVal objalarma As publicidad) As Boolean
-        Return List.Contains(objalarma)
+    Public Function Contains(ByVal objPublicidad As publicidad) As Boolean
+        Return List.Contains(objPublicidad)
     End Function
 
-    Public Sub Insert(ByVal index As Integer, ByVal objalarma As publicidad)
-        List.Insert(index, objalarma)
+    Public Sub Insert(ByVal index As Integer, ByVal objPublicidad As publicidad)
+        List.Insert(index, objPublicidad)
     End Sub
 
     Default Public Property Item(ByVal index As Integer) As publicidad
@@ -36,8 +36,8 @@ Public Class publicidads
         End Set
     End Property
 
-    Public Sub Remove(ByVal objalarma As publicidad)
-        List.Remove(objalarma)
+    Public Sub Remove(ByVal objPublicidad As publicidad)
+        List.Remove(objPublicidad)
     End Sub
 
 End Class
