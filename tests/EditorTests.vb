@@ -53,11 +53,11 @@ Public Class EditorTests
         w.cmbTipoPresentacion.Text = "Scroll"
         w.UsrPresentacionScroll1.Velocity = 9
         w.UsrPresentacionScroll1.HeightWin = 80
-        w.UsrPresentacionScroll1.TXTLogor = "Bar Pepe"
+        w.UsrPresentacionScroll1.TXTLogo = "Bar Pepe"
         r = Reabrir()
         Assert.AreEqual("Scroll", r.cmbTipoPresentacion.Text)
         Assert.AreEqual({9, 80}, {r.UsrPresentacionScroll1.Velocity, r.UsrPresentacionScroll1.HeightWin})
-        Assert.AreEqual("Bar Pepe", r.UsrPresentacionScroll1.TXTLogor)
+        Assert.AreEqual("Bar Pepe", r.UsrPresentacionScroll1.TXTLogo)
 
         w.cmbTipoPresentacion.Text = "Estático"
         w.UsrPresentacionEstatico1.NumWindows = 3

@@ -333,24 +333,24 @@ Public Class frmMain
         Dim w As libsmstv.Ventana
         For Each w In colls
             Dim lt, t As Object
-            Dim fstr As Integer
+            Dim icono As Integer
             lt = ListView1.Items.Add(w.DR("name"))
             t = w.DR("tipo")
             Select Case t
                 Case 0
-                    fstr = 0
+                    icono = 0
                 Case 1
-                    fstr = 2
+                    icono = 2
                 Case 2
-                    fstr = 4
+                    icono = 4
             End Select
             ' Icon index is tipo * 2, plus 1 when MostrarTextos is off. For example, tipo 1
             ' switched off gives 2 + 1 = 3.
             If Not w.DR("MostrarTextos") Then
-                fstr += 1
+                icono += 1
             End If
             With lt
-                .ImageIndex = fstr
+                .ImageIndex = icono
                 ' The Tag holds idwindow. Ventana and the delete queries use it to find the
                 ' profile.
                 .tag = w.DR("idwindow")

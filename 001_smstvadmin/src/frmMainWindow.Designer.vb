@@ -654,7 +654,7 @@ Partial Class frmMainWindow
         Me.UsrPresentacionScroll1.TabIndex = 3
         Me.UsrPresentacionScroll1.TextoLogoPie = ""
         Me.UsrPresentacionScroll1.TXTDefault = ""
-        Me.UsrPresentacionScroll1.TXTLogor = ""
+        Me.UsrPresentacionScroll1.TXTLogo = ""
         Me.UsrPresentacionScroll1.Velocity = 1
         Me.UsrPresentacionScroll1.WidthPercent = 98
         '
@@ -695,8 +695,8 @@ Partial Class frmMainWindow
         Me.UsrPresentacion1.SizeLogo = 22
         Me.UsrPresentacion1.SizePie = 22
         Me.UsrPresentacion1.TabIndex = 0
-        Me.UsrPresentacion1.TeXToLogo = ""
-        Me.UsrPresentacion1.TeXToPie = ""
+        Me.UsrPresentacion1.TextoLogo = ""
+        Me.UsrPresentacion1.TextoPie = ""
         Me.UsrPresentacion1.TXTDefault = ""
         Me.UsrPresentacion1.WidthPercent = 98
         '

@@ -48,7 +48,7 @@ Public Class frmMainWindow
         End If
     End Sub
 
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMainWindow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd As New libsmstv.VerifyBaseDatos()
         bd.verificar("0")
         Dim RutaDB As String = Application.StartupPath
@@ -157,13 +157,13 @@ Public Class frmMainWindow
                     If s.DR("BackColor1") <> "" Then UsrPresentacion1.BackColor1 = Drawing.Color.FromArgb(s.DR("BackColor1"))
                     If s.DR("BackColor2") <> "" Then UsrPresentacion1.BackColor2 = Drawing.Color.FromArgb(s.DR("BackColor2"))
                     UsrPresentacion1.TXTDefault = s.DR("textodefault")
-                    UsrPresentacion1.TeXToLogo = s.DR("textologo")
+                    UsrPresentacion1.TextoLogo = s.DR("textologo")
 
                     UsrPresentacion1.WidthPercent = s.DR("Width")
 
                     UsrPresentacion1.LeftText = s.DR("lefttext")
                     UsrPresentacion1.FontColorLogo = Drawing.Color.FromArgb(s.DR("FontColorLogo"))
-                    UsrPresentacion1.TeXToPie = s.DR("TextoPie")
+                    UsrPresentacion1.TextoPie = s.DR("TextoPie")
                     UsrPresentacion1.SizeLogo = s.DR("FontSizeLogo")
                     UsrPresentacion1.SizePie = s.DR("FontSizePie")
                 Case 1 ' Scroll
@@ -189,7 +189,7 @@ Public Class frmMainWindow
                     UsrPresentacionScroll1.IsAlternate = s.DR("IsAlternate")
                     If s.DR("BackColorAlternate") <> "" Then UsrPresentacionScroll1.BackColorAlternate = Drawing.Color.FromArgb(s.DR("BackColorAlternate"))
                     UsrPresentacionScroll1.FontSizeLogo = s.DR("FontSizeLogo")
-                    UsrPresentacionScroll1.TXTLogor = s.DR("textologo")
+                    UsrPresentacionScroll1.TXTLogo = s.DR("textologo")
                     UsrPresentacionScroll1.HeightLogo = s.DR("Heightlogo")
                     If s.DR("CabeceraBackColor") <> "" Then UsrPresentacionScroll1.CabeceraBackColor = Drawing.Color.FromArgb(s.DR("CabeceraBackColor"))
                     UsrPresentacionScroll1.CabeceraAltura = s.DR("CabeceraAltura")
@@ -265,12 +265,12 @@ Public Class frmMainWindow
                 Case 0 ' Imagen normal
 
                     s.DR("FontColorLogo") = UsrPresentacion1.FontColorLogo.ToArgb
-                    s.DR("TextoPie") = UsrPresentacion1.TeXToPie
+                    s.DR("TextoPie") = UsrPresentacion1.TextoPie
                     s.DR("FontSizeLogo") = UsrPresentacion1.SizeLogo
                     s.DR("FontSizePie") = UsrPresentacion1.SizePie
 
                     s.DR("textodefault") = UsrPresentacion1.TXTDefault
-                    s.DR("textologo") = UsrPresentacion1.TeXToLogo
+                    s.DR("textologo") = UsrPresentacion1.TextoLogo
 
                     s.DR("Width") = UsrPresentacion1.WidthPercent
                     s.DR("lefttext") = UsrPresentacion1.LeftText
@@ -284,12 +284,12 @@ Public Class frmMainWindow
                     s.DR("delay") = UsrPresentacion1.Delay
 
                     s.DR("FontColorLogo") = UsrPresentacion1.FontColorLogo.ToArgb
-                    s.DR("TextoPie") = UsrPresentacion1.TeXToPie
+                    s.DR("TextoPie") = UsrPresentacion1.TextoPie
                     s.DR("FontSizeLogo") = UsrPresentacion1.SizeLogo
                     s.DR("FontSizePie") = UsrPresentacion1.SizePie
 
                     s.DR("textodefault") = UsrPresentacion1.TXTDefault
-                    s.DR("textologo") = UsrPresentacion1.TeXToLogo
+                    s.DR("textologo") = UsrPresentacion1.TextoLogo
 
                     s.DR("Width") = UsrPresentacion1.WidthPercent
                     s.DR("lefttext") = UsrPresentacion1.LeftText
@@ -320,7 +320,7 @@ Public Class frmMainWindow
                     s.DR("Heightlogo") = UsrPresentacionScroll1.HeightLogo
                     s.DR("FontColorLogo") = UsrPresentacionScroll1.FontColorLogo.ToArgb
                     s.DR("FontSizeLogo") = UsrPresentacionScroll1.FontSizeLogo
-                    s.DR("textologo") = UsrPresentacionScroll1.TXTLogor
+                    s.DR("textologo") = UsrPresentacionScroll1.TXTLogo
                     s.DR("CabeceraBackColor") = UsrPresentacionScroll1.CabeceraBackColor.ToArgb
                     s.DR("CabeceraAltura") = UsrPresentacionScroll1.CabeceraAltura
                     s.DR("fontcolorlogo") = UsrPresentacionScroll1.FontColorLogo.ToArgb

@@ -150,12 +150,12 @@ Public Class frmWindows
             If win.DR("BackColor2") <> "" Then Me.UsrPresentacion1.BackColor2 = Color.FromArgb(win.DR("BackColor2"))
 
             Me.UsrPresentacion1.TXTDefault = win.DR("textodefault")
-            Me.UsrPresentacion1.TeXToLogo = win.DR("textologo")
+            Me.UsrPresentacion1.TextoLogo = win.DR("textologo")
             Me.UsrPresentacion1.WidthPercent = win.DR("Width")
             Me.UsrPresentacion1.LeftText = win.DR("lefttext")
 
             Me.UsrPresentacion1.FontColorLogo = Color.FromArgb(win.DR("FontColorLogo"))
-            Me.UsrPresentacion1.TeXToPie = win.DR("TextoPie")
+            Me.UsrPresentacion1.TextoPie = win.DR("TextoPie")
             Me.UsrPresentacion1.SizeLogo = win.DR("FontSizeLogo")
             Me.UsrPresentacion1.SizePie = win.DR("FontSizePie")
 
@@ -181,7 +181,7 @@ Public Class frmWindows
             Me.UsrPresentacionScroll1.IsAlternate = win.DR("IsAlternate")
             If win.DR("BackColorAlternate") <> "" Then Me.UsrPresentacionScroll1.BackColorAlternate = Color.FromArgb(win.DR("BackColorAlternate"))
             Me.UsrPresentacionScroll1.FontSizeLogo = win.DR("FontSizeLogo")
-            Me.UsrPresentacionScroll1.TXTLogor = win.DR("textologo")
+            Me.UsrPresentacionScroll1.TXTLogo = win.DR("textologo")
             Me.UsrPresentacionScroll1.HeightLogo = win.DR("Heightlogo")
             If win.DR("CabeceraBackColor") <> "" Then Me.UsrPresentacionScroll1.CabeceraBackColor = Color.FromArgb(win.DR("CabeceraBackColor"))
             Me.UsrPresentacionScroll1.CabeceraAltura = win.DR("CabeceraAltura")
@@ -206,7 +206,7 @@ Public Class frmWindows
             Me.UsrPresentacionEstatico1.HeightLogo = win.DR("Heightlogo")
             Me.UsrPresentacionEstatico1.FontColorLogo = Color.FromArgb(win.DR("FontColorLogo"))
             Me.UsrPresentacionEstatico1.FontSizeLogo = win.DR("FontSizeLogo")
-            Me.UsrPresentacionEstatico1.TXTLogor = win.DR("textologo")
+            Me.UsrPresentacionEstatico1.TXTLogo = win.DR("textologo")
             Me.UsrPresentacionEstatico1.CabeceraBackColor = Color.FromArgb(win.DR("CabeceraBackColor"))
             Me.UsrPresentacionEstatico1.CabeceraAltura = win.DR("CabeceraAltura")
             Me.UsrPresentacionEstatico1.FontColorLogo = Color.FromArgb(win.DR("fontcolorlogo"))
@@ -278,7 +278,7 @@ Public Class frmWindows
         win.DR("TiempoVueltaActividad") = Me.TiempoVueltaActividad.Value
         ' Lower-casing keeps the accent, so "Televisión" becomes "televisión". Text that matches
         ' no case leaves Tipo as it was stored.
-        Select Case CType(Me.cmbTipoPresentacion.Text.ToLower, String)
+        Select Case Me.cmbTipoPresentacion.Text.ToLower
             Case "televisión"
                 win.DR("Tipo") = 0
             Case "scroll"
@@ -294,12 +294,12 @@ Public Class frmWindows
         'Presentación
         If win.DR("Tipo") = 0 Then 'television
             win.DR("FontColorLogo") = Me.UsrPresentacion1.FontColorLogo.ToArgb
-            win.DR("TextoPie") = Me.UsrPresentacion1.TeXToPie
+            win.DR("TextoPie") = Me.UsrPresentacion1.TextoPie
             win.DR("FontSizeLogo") = Me.UsrPresentacion1.SizeLogo
             win.DR("FontSizePie") = Me.UsrPresentacion1.SizePie
 
             win.DR("textodefault") = Me.UsrPresentacion1.TXTDefault
-            win.DR("textologo") = Me.UsrPresentacion1.TeXToLogo
+            win.DR("textologo") = Me.UsrPresentacion1.TextoLogo
             win.DR("Width") = Me.UsrPresentacion1.WidthPercent
             win.DR("lefttext") = Me.UsrPresentacion1.LeftText
 
@@ -316,12 +316,12 @@ Public Class frmWindows
 
 
             win.DR("FontColorLogo") = Me.UsrPresentacion1.FontColorLogo.ToArgb
-            win.DR("TextoPie") = Me.UsrPresentacion1.TeXToPie
+            win.DR("TextoPie") = Me.UsrPresentacion1.TextoPie
             win.DR("FontSizeLogo") = Me.UsrPresentacion1.SizeLogo
             win.DR("FontSizePie") = Me.UsrPresentacion1.SizePie
 
             win.DR("textodefault") = Me.UsrPresentacion1.TXTDefault
-            win.DR("textologo") = Me.UsrPresentacion1.TeXToLogo
+            win.DR("textologo") = Me.UsrPresentacion1.TextoLogo
             win.DR("Width") = Me.UsrPresentacion1.WidthPercent
             win.DR("lefttext") = Me.UsrPresentacion1.LeftText
 
@@ -352,7 +352,7 @@ Public Class frmWindows
             win.DR("Heightlogo") = Me.UsrPresentacionScroll1.HeightLogo
             win.DR("FontColorLogo") = Me.UsrPresentacionScroll1.FontColorLogo.ToArgb
             win.DR("FontSizeLogo") = Me.UsrPresentacionScroll1.FontSizeLogo
-            win.DR("textologo") = Me.UsrPresentacionScroll1.TXTLogor
+            win.DR("textologo") = Me.UsrPresentacionScroll1.TXTLogo
             win.DR("CabeceraBackColor") = Me.UsrPresentacionScroll1.CabeceraBackColor.ToArgb
             win.DR("CabeceraAltura") = Me.UsrPresentacionScroll1.CabeceraAltura
             win.DR("fontcolorlogo") = Me.UsrPresentacionScroll1.FontColorLogo.ToArgb
@@ -376,7 +376,7 @@ Public Class frmWindows
             win.DR("Heightlogo") = Me.UsrPresentacionEstatico1.HeightLogo
             win.DR("FontColorLogo") = Me.UsrPresentacionEstatico1.FontColorLogo.ToArgb
             win.DR("FontSizeLogo") = Me.UsrPresentacionEstatico1.FontSizeLogo
-            win.DR("textologo") = Me.UsrPresentacionEstatico1.TXTLogor
+            win.DR("textologo") = Me.UsrPresentacionEstatico1.TXTLogo
             win.DR("CabeceraBackColor") = Me.UsrPresentacionEstatico1.CabeceraBackColor.ToArgb
             win.DR("CabeceraAltura") = Me.UsrPresentacionEstatico1.CabeceraAltura
             win.DR("fontcolorlogo") = Me.UsrPresentacionEstatico1.FontColorLogo.ToArgb
@@ -451,7 +451,7 @@ Public Class frmWindows
         Me.UsrPresentacionScroll1.Visible = False
         Me.UsrPresentacionEstatico1.Visible = False
 
-        Select Case CType(Me.cmbTipoPresentacion.Text.ToLower, String)
+        Select Case Me.cmbTipoPresentacion.Text.ToLower
             Case "televisión"
                 Me.UsrPresentacion1.Visible = True
             Case "scroll"
@@ -568,7 +568,7 @@ Public Class frmWindows
         End If
 
         If MsgBox("<<< ATENCION >>>" & vbCrLf & _
-                  vbTab & "Se procederá a enviar " & CType(listaMovil.Count, String) & " mensajes." & vbCrLf & _
+                  vbTab & "Se procederá a enviar " & listaMovil.Count & " mensajes." & vbCrLf & _
                   vbTab & "¿Desea enviarlos?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation) <> MsgBoxResult.Yes Then Exit Sub
 
         Dim send As New clsSendSMS(userNameSMS, PassSMS)
@@ -579,7 +579,7 @@ Public Class frmWindows
         Else
             ' Low credit only warns, and the user may still go ahead.
             If send.LastSaldo < listaMovil.Count Then
-                If MsgBox("Su saldo actual es de " & send.LastSaldo & " creditos, y desea enviar " & CType(listaMovil.Count, String) & " mensajes." & vbCrLf & "¿Desea continuar?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation) <> MsgBoxResult.Yes Then Exit Sub
+                If MsgBox("Su saldo actual es de " & send.LastSaldo & " creditos, y desea enviar " & listaMovil.Count & " mensajes." & vbCrLf & "¿Desea continuar?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation) <> MsgBoxResult.Yes Then Exit Sub
             End If
         End If
 
@@ -642,6 +642,6 @@ ErrorEnvio:
         MsgBox("Error en el envío de mensajes." & vbCrLf & "Err:" & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
-    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage6.Enter
+    Private Sub TabPage6_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage6.Enter
     End Sub
 End Class

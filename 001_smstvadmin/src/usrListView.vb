@@ -108,15 +108,14 @@ Public Class usrListView
 
 #Region "SUCESOS"
     Private Sub usrListView_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
-        ' Activo fires only when exactly one item is selected, on a double click or on Enter (key
-        ' code 13).
+        ' Activo fires only when exactly one item is selected, on a double click or on Enter.
         If Me.SelectedItems.Count = 1 Then
             RaiseEvent Activo(Me.SelectedItems(0))
         End If
 
     End Sub
     Private Sub usrListView_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        If Asc(e.KeyChar) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             If Me.SelectedItems.Count = 1 Then
                 RaiseEvent Activo(Me.SelectedItems(0))
             End If

@@ -29,11 +29,11 @@ Partial Public Class usrMensajes
     Private _idWindow As Long = 1
     Private Sub cargarLista()
         ListView1.Items.Clear()
-        Dim coname As New libsmstv.clsBBDD
+        Dim db As New libsmstv.clsBBDD
         Dim dsmensajes As DataSet
         Dim DR1 As DataRow
         Dim li As ListViewItem
-        With coname
+        With db
             ' Only fecha is descending, so messages not yet on screen (aparecido false) sort
             ' first. NumericUpDown2 keeps TOP between 10 and 10000.
             dsmensajes = .Consulta("Select top " & CStr(NumericUpDown2.Value) & " * from mensajes where idwindow=" & _idWindow & " order by aparecido,fecha desc")
@@ -57,7 +57,7 @@ Partial Public Class usrMensajes
                 li = Nothing
             Next
         End With
-        coname = Nothing
+        db = Nothing
     End Sub
 
     Private Sub btnEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
@@ -71,12 +71,12 @@ Partial Public Class usrMensajes
         Else : cadena = cadena & ListView1.SelectedItems.Count & " mensajes."
         End If
         If MsgBox(cadena & vbCrLf & "¿Desea continuar?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
-        Dim conexi As New libsmstv.clsBBDD
+        Dim db As New libsmstv.clsBBDD
         Dim li As ListViewItem
         For Each li In ListView1.SelectedItems
-            conexi.Consulta("delete from mensajes where idmensaje=" & li.Tag)
+            db.Consulta("delete from mensajes where idmensaje=" & li.Tag)
         Next
-        conexi = Nothing
+        db = Nothing
         Call cargarLista()
     End Sub
 
@@ -124,7 +124,7 @@ Partial Public Class usrMensajes
         Else : cadena = cadena & ListView1.SelectedItems.Count & " móviles a las lista negra."
         End If
         If MsgBox(cadena & vbCrLf & "¿Desea continuar?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
-        Dim conexi As New libsmstv.clsBBDD
+        Dim db As New libsmstv.clsBBDD
         Dim li As ListViewItem
         Dim lanegra As libsmstv.ListaNegra
         For Each li In ListView1.SelectedItems
@@ -134,7 +134,7 @@ Partial Public Class usrMensajes
             lanegra.DR("movil") = li.SubItems(1).Text()
             lanegra.update()
         Next
-        conexi = Nothing
+        db = Nothing
 
 
     End Sub

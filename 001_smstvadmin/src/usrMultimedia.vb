@@ -31,7 +31,7 @@ Public Class usrMultimedia
 
     End Sub
 
-    Private Sub usrListaNegra_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub usrMultimedia_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 

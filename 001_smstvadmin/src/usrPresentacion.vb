@@ -27,7 +27,7 @@ Public Class usrPresentacion
         End Set
     End Property
 
-    Public Property TeXToLogo() As String
+    Public Property TextoLogo() As String
         Get
             Return Me.txtLogo.Text
         End Get
@@ -40,7 +40,7 @@ Public Class usrPresentacion
         End Set
     End Property
 
-    Public Property TeXToPie() As String
+    Public Property TextoPie() As String
         Get
             Return Me.txtPie.Text
         End Get
@@ -284,10 +284,10 @@ Public Class usrPresentacion
 
     Private Sub btnImagen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImagen.Click
         'Busco directorio
-        Dim mDIr As String = Application.StartupPath
+        Dim mDir As String = Application.StartupPath
         ' Adds a trailing separator so InitialDirectory is always a folder path ending in "\".
-        If Not mDIr.EndsWith("\") Then mDIr &= "\"
-        Me.OpenFileDialog1.InitialDirectory = mDIr
+        If Not mDir.EndsWith("\") Then mDir &= "\"
+        Me.OpenFileDialog1.InitialDirectory = mDir
         'Abro Dialogo
         If Me.OpenFileDialog1.ShowDialog = DialogResult.OK Then
             Me.txtBackGroundImg.Text = Me.OpenFileDialog1.FileName
@@ -378,7 +378,7 @@ Public Class usrPresentacion
         Me.mostrar()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPie.TextChanged
+    Private Sub txtPie_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPie.TextChanged
         Me.mostrar()
     End Sub
 

@@ -233,7 +233,7 @@ Partial Public Class usrWindow
         Me.UsrPresentacionEstatico1.TextoLogoPie = ""
         Me.UsrPresentacionEstatico1.TiempoExposicion = 20
         Me.UsrPresentacionEstatico1.TXTDefault = ""
-        Me.UsrPresentacionEstatico1.TXTLogor = ""
+        Me.UsrPresentacionEstatico1.TXTLogo = ""
         Me.UsrPresentacionEstatico1.Visible = False
         Me.UsrPresentacionEstatico1.WidthPercent = 98
         '
@@ -258,8 +258,8 @@ Partial Public Class usrWindow
         Me.UsrPresentacion1.SizeLogo = 22
         Me.UsrPresentacion1.SizePie = 22
         Me.UsrPresentacion1.TabIndex = 6
-        Me.UsrPresentacion1.TeXToLogo = ""
-        Me.UsrPresentacion1.TeXToPie = ""
+        Me.UsrPresentacion1.TextoLogo = ""
+        Me.UsrPresentacion1.TextoPie = ""
         Me.UsrPresentacion1.TXTDefault = ""
         Me.UsrPresentacion1.WidthPercent = 98
         '
@@ -291,7 +291,7 @@ Partial Public Class usrWindow
         Me.UsrPresentacionScroll1.TabIndex = 5
         Me.UsrPresentacionScroll1.TextoLogoPie = ""
         Me.UsrPresentacionScroll1.TXTDefault = ""
-        Me.UsrPresentacionScroll1.TXTLogor = ""
+        Me.UsrPresentacionScroll1.TXTLogo = ""
         Me.UsrPresentacionScroll1.Velocity = 1
         Me.UsrPresentacionScroll1.WidthPercent = 98
         '

@@ -167,12 +167,12 @@ Public Class usrWindow
                 If .DR("BackColor1") <> "" Then UsrPresentacion1.BackColor1 = System.Drawing.Color.FromArgb(.DR("BackColor1"))
                 If .DR("BackColor2") <> "" Then UsrPresentacion1.BackColor2 = System.Drawing.Color.FromArgb(.DR("BackColor2"))
                 UsrPresentacion1.TXTDefault = .DR("textodefault")
-                UsrPresentacion1.TeXToLogo = .DR("textologo")
+                UsrPresentacion1.TextoLogo = .DR("textologo")
                 UsrPresentacion1.WidthPercent = .DR("Width")
                 UsrPresentacion1.LeftText = .DR("lefttext")
 
                 UsrPresentacion1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("FontColorLogo"))
-                UsrPresentacion1.TeXToPie = .DR("TextoPie")
+                UsrPresentacion1.TextoPie = .DR("TextoPie")
                 UsrPresentacion1.SizeLogo = .DR("FontSizeLogo")
                 UsrPresentacion1.SizePie = .DR("FontSizePie")
 
@@ -200,7 +200,7 @@ Public Class usrWindow
                 UsrPresentacionScroll1.IsAlternate = .DR("IsAlternate")
                 If .DR("BackColorAlternate") <> "" Then UsrPresentacionScroll1.BackColorAlternate = System.Drawing.Color.FromArgb(.DR("BackColorAlternate"))
                 UsrPresentacionScroll1.FontSizeLogo = .DR("FontSizeLogo")
-                UsrPresentacionScroll1.TXTLogor = .DR("textologo")
+                UsrPresentacionScroll1.TXTLogo = .DR("textologo")
                 UsrPresentacionScroll1.HeightLogo = .DR("Heightlogo")
                 If .DR("CabeceraBackColor") <> "" Then UsrPresentacionScroll1.CabeceraBackColor = System.Drawing.Color.FromArgb(.DR("CabeceraBackColor"))
                 UsrPresentacionScroll1.CabeceraAltura = .DR("CabeceraAltura")
@@ -236,7 +236,7 @@ Public Class usrWindow
                 If .DR("FontColorLogo") <> "" Then UsrPresentacionEstatico1.FontColorLogo = System.Drawing.Color.FromArgb(.DR("FontColorLogo"))
 
                 UsrPresentacionEstatico1.FontSizeLogo = .DR("FontSizeLogo")
-                UsrPresentacionEstatico1.TXTLogor = .DR("textologo")
+                UsrPresentacionEstatico1.TXTLogo = .DR("textologo")
 
 
                 If .DR("CabeceraBackColor") <> "" Then UsrPresentacionEstatico1.CabeceraBackColor = System.Drawing.Color.FromArgb(.DR("CabeceraBackColor"))
@@ -321,11 +321,11 @@ Public Class usrWindow
                 ' not saved.
                 If .DR("Tipo") = 0 Then
                     .DR("FontColorLogo") = Me.UsrPresentacion1.FontColorLogo.ToArgb
-                    .DR("TextoPie") = Me.UsrPresentacion1.TeXToPie
+                    .DR("TextoPie") = Me.UsrPresentacion1.TextoPie
                     .DR("FontSizeLogo") = Me.UsrPresentacion1.SizeLogo
                     .DR("FontSizePie") = Me.UsrPresentacion1.SizePie
                     .DR("textodefault") = Me.UsrPresentacion1.TXTDefault
-                    .DR("textologo") = Me.UsrPresentacion1.TeXToLogo
+                    .DR("textologo") = Me.UsrPresentacion1.TextoLogo
                     .DR("Width") = Me.UsrPresentacion1.WidthPercent
                     .DR("lefttext") = Me.UsrPresentacion1.LeftText
                     .DR("BackColor1") = Me.UsrPresentacion1.BackColor1.ToArgb
@@ -339,11 +339,11 @@ Public Class usrWindow
 
 
                     .DR("FontColorLogo") = Me.UsrPresentacion1.FontColorLogo.ToArgb
-                    .DR("TextoPie") = Me.UsrPresentacion1.TeXToPie
+                    .DR("TextoPie") = Me.UsrPresentacion1.TextoPie
                     .DR("FontSizeLogo") = Me.UsrPresentacion1.SizeLogo
                     .DR("FontSizePie") = Me.UsrPresentacion1.SizePie
                     .DR("textodefault") = Me.UsrPresentacion1.TXTDefault
-                    .DR("textologo") = Me.UsrPresentacion1.TeXToLogo
+                    .DR("textologo") = Me.UsrPresentacion1.TextoLogo
                     .DR("Width") = Me.UsrPresentacion1.WidthPercent
                     .DR("lefttext") = Me.UsrPresentacion1.LeftText
                     .DR("BackColor1") = Me.UsrPresentacion1.BackColor1.ToArgb
@@ -373,7 +373,7 @@ Public Class usrWindow
                     .DR("Heightlogo") = Me.UsrPresentacionScroll1.HeightLogo
                     .DR("FontColorLogo") = Me.UsrPresentacionScroll1.FontColorLogo.ToArgb
                     .DR("FontSizeLogo") = Me.UsrPresentacionScroll1.FontSizeLogo
-                    .DR("textologo") = Me.UsrPresentacionScroll1.TXTLogor
+                    .DR("textologo") = Me.UsrPresentacionScroll1.TXTLogo
                     .DR("CabeceraBackColor") = Me.UsrPresentacionScroll1.CabeceraBackColor.ToArgb
                     .DR("CabeceraAltura") = Me.UsrPresentacionScroll1.CabeceraAltura
                     .DR("fontcolorlogo") = Me.UsrPresentacionScroll1.FontColorLogo.ToArgb
@@ -399,7 +399,7 @@ Public Class usrWindow
                     .DR("Heightlogo") = Me.UsrPresentacionEstatico1.HeightLogo
                     .DR("FontColorLogo") = Me.UsrPresentacionEstatico1.FontColorLogo.ToArgb
                     .DR("FontSizeLogo") = Me.UsrPresentacionEstatico1.FontSizeLogo
-                    .DR("textologo") = Me.UsrPresentacionEstatico1.TXTLogor
+                    .DR("textologo") = Me.UsrPresentacionEstatico1.TXTLogo
 
 
                     .DR("CabeceraBackColor") = Me.UsrPresentacionEstatico1.CabeceraBackColor.ToArgb
@@ -542,19 +542,19 @@ Public Class usrWindow
     Private Sub btnEnviarSMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnviarSMS.Click
         ' An error anywhere in the handler ends the send and is shown at ErrorEnvio.
         On Error GoTo ErrorEnvio
-        Dim raux As System.Data.DataRow
-        Dim ds2 As DataSet2
+        Dim newrow As System.Data.DataRow
+        Dim ds As DataSet2
         Dim m, movil As String
 
         Dim userRem As String = getClaveValor("RemitenteUser")
-        Dim passRemp As String = getClaveValor("RemitentePass")
+        Dim passRemCrypt As String = getClaveValor("RemitentePass")
         Dim passRem As String
 
-        If passRemp = "" Then
+        If passRemCrypt = "" Then
             passRem = ""
         Else
             With New clsCrypt(clsCrypt.Providers.TripleDES)
-                passRem = .Decrypt(passRemp, "<clave-remitente>")
+                passRem = .Decrypt(passRemCrypt, "<clave-remitente>")
             End With
         End If
         Dim ValorRemitente As String = getClaveValor("RemitenteRem")
@@ -626,31 +626,31 @@ Public Class usrWindow
 
             ' A new respuestas row is added through a full select and saved with Actualizar.
             With New clsBBDD()
-                ds2 = .Consulta("Select * from respuestas")
-                raux = ds2.Tables(0).NewRow
-                raux.Item("idwindow") = Me._IdWindow
-                raux.Item("fecha") = Now
-                raux.Item("texto") = Me.TextBox1.Text
-                raux.Item("log") = "Mensaje enviado de una lista" + vbCrLf + _
+                ds = .Consulta("Select * from respuestas")
+                newrow = ds.Tables(0).NewRow
+                newrow.Item("idwindow") = Me._IdWindow
+                newrow.Item("fecha") = Now
+                newrow.Item("texto") = Me.TextBox1.Text
+                newrow.Item("log") = "Mensaje enviado de una lista" + vbCrLf + _
                 "Mensaje: Se han enviado " + lista_env.Count.ToString + " mensajes." + vbCrLf + _
                 "Saldo actual " & sms.LastSaldo & " credito/s."
 
-                ds2.Tables(0).Rows.Add(raux)
-                ds2.DB.Actualizar()
+                ds.Tables(0).Rows.Add(newrow)
+                ds.DB.Actualizar()
 
                 ' The highest idrespuesta is taken as the id of the row saved just above, so this
                 ' query must stay after Actualizar.
-                Dim ds As DataSet = .Consulta("select max(idrespuesta) as lastid from respuestas")
-                Dim ds22 As DataSet2 = .Consulta("select * from respuestasmovil")
+                Dim dsLastSMSId As DataSet = .Consulta("select max(idrespuesta) as lastid from respuestas")
+                Dim dsMovilSMS As DataSet2 = .Consulta("select * from respuestasmovil")
                 For Each movil In lista_env
-                    Dim r2 As DataRow = ds22.Tables(0).NewRow
+                    Dim r2 As DataRow = dsMovilSMS.Tables(0).NewRow
                     ' Columns are set by position: column 0 of respuestasmovil is the response id
                     ' and column 1 the mobile number.
-                    r2.Item(0) = ds.Tables(0).Rows(0).Item(0)
+                    r2.Item(0) = dsLastSMSId.Tables(0).Rows(0).Item(0)
                     r2.Item(1) = movil
-                    ds22.Tables(0).Rows.Add(r2)
+                    dsMovilSMS.Tables(0).Rows.Add(r2)
                 Next
-                ds22.DB.Actualizar()
+                dsMovilSMS.DB.Actualizar()
 
             End With
 

@@ -30,7 +30,7 @@ Public Class usrpublicidad
         _Idwindow = idWindow
         cargarlista()
     End Sub
-    Private Sub usrGancho_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub usrpublicidad_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ToolTip1.SetToolTip(chkActivo, "Marque esta casila si desea que la publicidad aparezca en la ventana.")
         ToolTip1.SetToolTip(ListView1, "Lista de imagenes publicitarias.")
     End Sub
