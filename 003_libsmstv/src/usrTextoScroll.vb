@@ -46,7 +46,7 @@ Public Class usrTextoScroll
         Me.Refresh()
     End Sub
 
-    Private Sub UserControl_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub usrTextoScroll_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         If Not _ISPicture AndAlso _size > 0 Then
             Using myBrush As New SolidBrush(_FontColor), myFont As New System.Drawing.Font(_fontName, _size, _Style, GraphicsUnit.Pixel)
                 Dim rect1 As New RectangleF(0, 0, Me.Width, Me.Height)
