@@ -11,7 +11,7 @@ Module ModMain
 
         ' Only a result of 5 stops startup; any other value continues.
         If s = 5 Then
-            MsgBox("Contraseña incorrecta", 48 + 0, "Error de aautentificación")
+            MsgBox("Contraseña incorrecta", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, "Error de aautentificación")
             ' Application.Exit alone would return into main with no message loop running; End
             ' stops the process here.
             Application.Exit()
@@ -54,7 +54,7 @@ Module ModMain
             ' raise Abrir.
             If objs.Count = 0 Then
                 ' Si no hay ventanas mostrará el mensaje correspondientes.
-                MsgBox("No hay ningún perfil Creado." & vbCrLf & "Acceda a la seción administración para crear uno.", 48 + 0)
+                MsgBox("No hay ningún perfil Creado." & vbCrLf & "Acceda a la seción administración para crear uno.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
             ElseIf objs.Count = 1 Then
                 ' Si solo hay una, abre la ventana
                 abrir(objs.Item(0).dr("idwindow"))
@@ -73,7 +73,7 @@ Module ModMain
 
         If objs.Count = 0 Then
             ' Si no hay ventanas mostrará el mensaje correspondiente.
-            MsgBox("No hay ningún perfil Creado." & vbCrLf & "Acceda a la seción administración para crear uno.", 48 + 0)
+            MsgBox("No hay ningún perfil Creado." & vbCrLf & "Acceda a la seción administración para crear uno.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
         ElseIf objs.Count = 1 Then
             ' Si solo hay una, abre la ventana
             abrir(objs.Item(0).dr("idwindow"))

@@ -34,8 +34,8 @@ Public Class frmEstatico
 
         Public SegDelayGancho As Long
         Public porcentGancho As Integer
-        Public MinAntiguioMensaje As Integer
-        Public MinPublidicad As Integer
+        Public MinAntiguoMensaje As Integer
+        Public MinPublicidad As Integer
         Public AleatorioPublicidad As Boolean
 
         Public width As Integer
@@ -125,7 +125,7 @@ Public Class frmEstatico
         ds.DB.Actualizar()
     End Sub
 
-    Private Sub frmScroll_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEstatico_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' ShowCursor keeps a display counter. 0 decrements it to hide the cursor, and the -1 in
         ' the Closing handler increments it again.
         ShowCursor(0)
@@ -144,7 +144,7 @@ Public Class frmEstatico
         db = Nothing
 
         ' RefrescarConfiguracion must run before the loaders, because they read hayGanchos,
-        ' hayPublicidad and MinAntiguioMensaje. cargarVentanas comes last because it needs
+        ' hayPublicidad and MinAntiguoMensaje. cargarVentanas comes last because it needs
         ' NumWindows and filled queues. NoEnviarPendientes is read first, as
         ' RefrescarConfiguracion starts the thread that loads the pending messages.
         Configuracion.NoEnviarPendientes = New Ventana(idWindow).DR("NoEnviarPendientes")
@@ -158,7 +158,7 @@ Public Class frmEstatico
         Me.Size = Screen.FromControl(Me).WorkingArea.Size
         cargarVentanas()
     End Sub
-    Private Sub frmScroll_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmEstatico_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ShowCursor(-1)
     End Sub
 
@@ -277,9 +277,9 @@ Public Class frmEstatico
             MensajesAntiguos = New SortedList
             Dim db As New clsBBDD
             Dim ds As DataSet
-            ' Takes the MinAntiguioMensaje most recent shown messages by codsms. A value of 0 gives no
+            ' Takes the MinAntiguoMensaje most recent shown messages by codsms. A value of 0 gives no
             ' rows.
-            ds = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
+            ds = db.Consulta("Select top " & Configuracion.MinAntiguoMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
             If ds Is Nothing Then Exit Sub
             Dim msg As Mensaje
             Dim vdr As DataRow
@@ -518,9 +518,10 @@ Public Class frmEstatico
         Dim i As Byte
         SyncLock colas
             For i = 1 To Configuracion.NumWindows
-                ' numVentana must be set before Caputer, because mostrar reads it to place the slot.
+                ' numVentana must be set before mostrarSiguiente, because mostrar reads it to place the
+                ' slot.
                 numVentana = i - 1
-                Caputer()
+                mostrarSiguiente()
             Next
         End SyncLock
         ' TimerVentanas disables itself on Elapsed, so the next rebuild is scheduled only after
@@ -553,7 +554,7 @@ Public Class frmEstatico
     ''' direct message, then a fixed message or an old message, then textDefault. Each branch that
     ''' shows something exits, so textDefault appears only when nothing else was shown.
     ''' </summary>
-    Private Sub Caputer()
+    Private Sub mostrarSiguiente()
         On Error Resume Next
         Application.DoEvents()
         ' With TiempoInactividad at 0, content is always on. MostrarTextos False still forces it
@@ -561,9 +562,9 @@ Public Class frmEstatico
         If Configuracion.TiempoInactividad = 0 Then VerControl = True
         VerControl = VerControl And MostrarTextos
         If ColaPublicidad.Count > 0 And VerControl Then
-            ' An advert is shown only when more than MinPublidicad minutes have passed since the
+            ' An advert is shown only when more than MinPublicidad minutes have passed since the
             ' last one. Only the first advert by key is shown, and it is removed from the queue.
-            If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublidicad Then
+            If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublicidad Then
                 FLastPublicidad = Now
                 Dim idPublicidad As String
                 For Each idPublicidad In ColaPublicidad.Keys
@@ -714,8 +715,8 @@ Public Class frmEstatico
         Configuracion.hayPublicidad = Window.DR.Item("HayPublicidad")
 
         Configuracion.SegDelayGancho = Window.DR.Item("SegDelayGancho")
-        Configuracion.MinAntiguioMensaje = Window.DR.Item("MinAntiguoMensaje")
-        Configuracion.MinPublidicad = Window.DR.Item("MinPublicidad")
+        Configuracion.MinAntiguoMensaje = Window.DR.Item("MinAntiguoMensaje")
+        Configuracion.MinPublicidad = Window.DR.Item("MinPublicidad")
         Configuracion.AleatorioPublicidad = Window.DR.Item("AleatorioPublicidad")
         Configuracion.porcentGancho = Window.DR.Item("porcentGancho")
         Configuracion.width = Window.DR.Item("width")
@@ -820,7 +821,7 @@ Public Class frmEstatico
 
     End Sub
 
-    Private Sub frmScroll_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmEstatico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' F3 closes the form. When more than one Ventanas row exists, the cursor is restored and
         ' ReAbrir runs.
         If e.KeyCode = Keys.F3 Then

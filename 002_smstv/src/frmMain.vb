@@ -32,8 +32,8 @@ Public Class frmMain
         Public Delay As Long
         Public SegDelayGancho As Long
         Public porcentGancho As Integer
-        Public MinAntiguioMensaje As Integer
-        Public MinPublidicad As Integer
+        Public MinAntiguoMensaje As Integer
+        Public MinPublicidad As Integer
         Public AleatorioPublicidad As Boolean
         Public width As Integer
         Public leftText As Long
@@ -118,8 +118,8 @@ Public Class frmMain
         Configuracion.hayFiltros = IIf(ds.Tables(0).Rows(0).Item(0) = "1", True, False)
         Configuracion.hayPublicidad = Window.DR.Item("HayPublicidad")
         Configuracion.SegDelayGancho = Window.DR.Item("SegDelayGancho")
-        Configuracion.MinAntiguioMensaje = Window.DR.Item("MinAntiguoMensaje")
-        Configuracion.MinPublidicad = Window.DR.Item("MinPublicidad")
+        Configuracion.MinAntiguoMensaje = Window.DR.Item("MinAntiguoMensaje")
+        Configuracion.MinPublicidad = Window.DR.Item("MinPublicidad")
         Configuracion.AleatorioPublicidad = Window.DR.Item("AleatorioPublicidad")
         Configuracion.porcentGancho = Window.DR.Item("porcentGancho")
         Configuracion.width = Window.DR.Item("width")
@@ -150,8 +150,8 @@ Public Class frmMain
         loadPublicidad()
         loadMensajesAntiguos()
         Dibujar()
-        Dim hr As New Threading.Thread(AddressOf refrescarColas)
-        hr.Start()
+        Dim threfrescarColas As New Threading.Thread(AddressOf refrescarColas)
+        threfrescarColas.Start()
     End Sub
     Private Sub loadMultimedia()
         If Configuracion.HayMultimedia Then
@@ -239,7 +239,7 @@ Public Class frmMain
         SyncLock colas
             MensajesAntiguos = New SortedList
             Dim db As New clsBBDD
-            Dim ds As DataSet = db.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow= " & _
+            Dim ds As DataSet = db.Consulta("Select top " & Configuracion.MinAntiguoMensaje & " * from mensajes where idwindow= " & _
                                               idWindow & " and " & _
                                               "aparecido=true AND movil Not in (select movil from listanegra)" & _
                                               " order by codsms desc")
@@ -457,7 +457,7 @@ Public Class frmMain
             VerControl = VerControl And MostrarTextos
             Me.UsrTexto1.Visible = VerControl
             If Publicidad.Count > 0 And VerControl Then
-                If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublidicad Then
+                If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublicidad Then
                     FLastPublicidad = Now
                     Dim i As String
                     Dim p As libsmstv.publicidad

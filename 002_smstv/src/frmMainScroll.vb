@@ -34,8 +34,8 @@ Public Class frmMainScroll
         Dim Delay As Long
         Dim SegDelayGancho As Long
         Dim porcentGancho As Integer
-        Dim MinAntiguioMensaje As Integer
-        Dim MinPublidicad As Integer
+        Dim MinAntiguoMensaje As Integer
+        Dim MinPublicidad As Integer
         Dim AleatorioPublicidad As Boolean
         Dim width As Integer
         Dim leftText As Long
@@ -70,8 +70,8 @@ Public Class frmMainScroll
     Private MensajesDirectos As New SortedList
     Private MensajesAntiguos As New SortedList
     Private Publicidad As New SortedList
-    ' Held by the queue loaders, which run on their own threads, and while Caputer reads the
-    ' queues, so a queue is never rebuilt while it is read.
+    ' Held by the queue loaders, which run on their own threads, and while mostrarSiguiente reads
+    ' the queues, so a queue is never rebuilt while it is read.
     Private ReadOnly colas As New Object
     Private Window As Ventana
     Private msgServer As New clsGetSMS
@@ -85,20 +85,20 @@ Public Class frmMainScroll
     Private MostrarTextos As Boolean
 
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMainScroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Hides the cursor for the whole display session; the Closing handler shows it again.
         ShowCursor(0)
         ' Read before Refrescar, which fills the rest of Configuracion.
         Configuracion.NoEnviarPendientes = New Ventana(1).DR("NoEnviarPendientes")
         loadMensajesDirectosComprobar()
         ' These loaders run before Refrescar has filled Configuracion, so the flags are False here
-        ' and the lists start empty. Caputer reloads them later on background threads.
+        ' and the lists start empty. mostrarSiguiente reloads them later on background threads.
         loadMensajesFijos()
         loadPublicidad()
         loadMensajesAntiguos()
         Me.Refrescar()
         Me.FLastPublicidad = Now
-        Me.Caputer()
+        Me.mostrarSiguiente()
     End Sub
 
 #Region " Configuración "
@@ -131,8 +131,8 @@ Public Class frmMainScroll
         Me.Configuracion.hayFiltros = Me.Window.DR("HayFiltros")
         Me.Configuracion.hayPublicidad = Me.Window.DR("HayPublicidad")
         Me.Configuracion.SegDelayGancho = Me.Window.DR("SegDelayGancho")
-        Me.Configuracion.MinAntiguioMensaje = Me.Window.DR("MinAntiguoMensaje")
-        Me.Configuracion.MinPublidicad = Me.Window.DR("MinPublicidad")
+        Me.Configuracion.MinAntiguoMensaje = Me.Window.DR("MinAntiguoMensaje")
+        Me.Configuracion.MinPublicidad = Me.Window.DR("MinPublicidad")
         Me.Configuracion.AleatorioPublicidad = Me.Window.DR("AleatorioPublicidad")
         Me.Configuracion.porcentGancho = Me.Window.DR("porcentGancho")
         Me.Configuracion.width = Me.Window.DR("width")
@@ -311,9 +311,9 @@ Public Class frmMainScroll
 
             Dim query As String
             Dim row As DataRow
-            ' Takes the MinAntiguioMensaje newest shown messages from senders not on the blacklist.
+            ' Takes the MinAntiguoMensaje newest shown messages from senders not on the blacklist.
             ' These are used as filler when nothing new is waiting.
-            query = "Select top " & Me.Configuracion.MinAntiguioMensaje & " * from mensajes where aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc"
+            query = "Select top " & Me.Configuracion.MinAntiguoMensaje & " * from mensajes where aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc"
             Dim ds As DataSet
             ds = bbdd.Consulta(query)
 
@@ -609,7 +609,7 @@ Public Class frmMainScroll
     ''' then a fixed message or an old message, then the default text. Each branch that shows
     ''' something exits at once.
     ''' </summary>
-    Private Sub Caputer()
+    Private Sub mostrarSiguiente()
         SyncLock colas
             Application.DoEvents()
             If Me.Configuracion.TiempoInactividad = 0 Then
@@ -620,9 +620,9 @@ Public Class frmMainScroll
             Me.VerControl = Me.VerControl And Me.MostrarTextos
 
             If Me.Publicidad.Count > 0 And Me.VerControl Then
-                ' DateDiff counts minute boundaries and the test is strict, so with MinPublidicad 5 an
+                ' DateDiff counts minute boundaries and the test is strict, so with MinPublicidad 5 an
                 ' ad waits until 6 boundaries have passed.
-                If DateDiff(DateInterval.Minute, Me.FLastPublicidad, Now) > Me.Configuracion.MinPublidicad Then
+                If DateDiff(DateInterval.Minute, Me.FLastPublicidad, Now) > Me.Configuracion.MinPublicidad Then
                     Me.FLastPublicidad = Now
                     Dim key As String
                     Dim p As publicidad
@@ -781,7 +781,7 @@ Public Class frmMainScroll
 #End Region
 
     Private b As Boolean
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMainScroll_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ShowCursor(-1)
     End Sub
 
@@ -818,10 +818,10 @@ Public Class frmMainScroll
         If controDelete IsNot Nothing Then controDelete.Dispose()
         Me.Scroll.Enabled = True
 
-        ' When the bottom of the newest text rises into view, Caputer appends the next item, so
-        ' the panel is refilled one item at a time.
+        ' When the bottom of the newest text rises into view, mostrarSiguiente appends the next item,
+        ' so the panel is refilled one item at a time.
         If Me.PosUltimoTexto < Me.Panel1.Height Then
-            Me.Caputer()
+            Me.mostrarSiguiente()
         End If
 
     End Sub

@@ -189,7 +189,7 @@ Public Class frmScroll
     Public Sub loadMensajesAntiguos()
         MensajesAntiguos = New SortedList
         Dim bbdd As New clsBBDD
-        Dim ds As DataSet = bbdd.Consulta("Select top " & Configuracion.MinAntiguioMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
+        Dim ds As DataSet = bbdd.Consulta("Select top " & Configuracion.MinAntiguoMensaje & " * from mensajes where idwindow=" & idWindow & " and aparecido=true AND movil Not in (select movil from listanegra) order by codsms desc")
 
         If ds Is Nothing Then Exit Sub
 
@@ -419,7 +419,7 @@ Public Class frmScroll
 
         If pnMensajes.Controls.Count = 0 Then
             PosUltimoTexto = 0
-            Caputer()
+            mostrarSiguiente()
             Scroll.Enabled = True
             Exit Sub
         Else
@@ -439,7 +439,7 @@ Public Class frmScroll
         End If
 
         If PosUltimoTexto < pnMensajes.Height Then
-            Caputer()
+            mostrarSiguiente()
         End If
         Scroll.Enabled = True
     End Sub
@@ -472,7 +472,7 @@ Public Class frmScroll
     End Sub
     Dim isAlter As Boolean
 
-    Private Sub Caputer()
+    Private Sub mostrarSiguiente()
         On Error Resume Next
         Application.DoEvents()
 
@@ -480,7 +480,7 @@ Public Class frmScroll
         VerControl = VerControl And MostrarTextos
 
         If listaPublicidad.Count > 0 And VerControl Then
-            If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublidicad Then
+            If DateDiff(DateInterval.Minute, FLastPublicidad, Now) > Configuracion.MinPublicidad Then
                 FLastPublicidad = Now
                 Dim k As String
                 For Each k In listaPublicidad.Keys
@@ -626,8 +626,8 @@ Public Class frmScroll
         Configuracion.hayFiltros = IIf(resul.Tables(0).Rows(0).Item(0) = "1", True, False)
         Configuracion.hayPublicidad = Window.DR("HayPublicidad")
         Configuracion.SegDelayGancho = Window.DR("SegDelayGancho")
-        Configuracion.MinAntiguioMensaje = Window.DR("MinAntiguoMensaje")
-        Configuracion.MinPublidicad = Window.DR("MinPublicidad")
+        Configuracion.MinAntiguoMensaje = Window.DR("MinAntiguoMensaje")
+        Configuracion.MinPublicidad = Window.DR("MinPublicidad")
         Configuracion.AleatorioPublicidad = Window.DR("AleatorioPublicidad")
         Configuracion.porcentGancho = Window.DR("porcentGancho")
         Configuracion.width = Window.DR("width")
@@ -766,8 +766,8 @@ Public Class frmScroll
         Public Delay As Long
         Public SegDelayGancho As Long
         Public porcentGancho As Integer
-        Public MinAntiguioMensaje As Integer
-        Public MinPublidicad As Integer
+        Public MinAntiguoMensaje As Integer
+        Public MinPublicidad As Integer
         Public AleatorioPublicidad As Boolean
         Public width As Integer
         Public leftText As Long

@@ -91,8 +91,7 @@ Partial Public Class usrListView
         End If
     End Sub
     Private Sub usrListView_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        ' 13 is the Enter key.
-        If Asc(e.KeyChar) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             If Me.SelectedItems.Count = 1 Then
                 RaiseEvent Activo(Me.SelectedItems.Item(0))
             End If
