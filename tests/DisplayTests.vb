@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports libsmstv
 Imports smstv_admin
@@ -62,9 +62,15 @@ Public Class DisplayTests
             Threading.Thread.Sleep(20)
         Loop Until esperados.All(Function(e) vistos.Contains(e)) OrElse Now > fin
         Dim relojes = frm.GetType().GetFields(Privado).Where(Function(x) x.FieldType Is GetType(Timers.Timer)).Select(Function(x) CType(x.GetValue(frm), Timers.Timer))
-        For Each r In relojes : r.Stop() : Next
-        Threading.Thread.Sleep(500)
-        For Each r In relojes : r.Stop() : Next
+        ' A fetch still running turns its timer on again when done: stop the timers until none has
+        ' come on for two seconds, so that no write reaches the next test's database.
+        Dim quieto As Date = Now.AddSeconds(2)
+        Do
+            For Each r In relojes
+                If r.Enabled Then r.Stop() : quieto = Now.AddSeconds(2)
+            Next
+            Threading.Thread.Sleep(100)
+        Loop Until Now > quieto
         GetType(Control).GetMethod("OnKeyDown", Privado).Invoke(frm, New Object() {New KeyEventArgs(Keys.F3)})
         Assert.IsTrue(frm.IsDisposed, "F3 closes the presenter of the only profile")
         Return vistos
