@@ -112,6 +112,7 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbDataAdapter
         Friend ReadOnly Inner As SqliteDataAdapter
+        Friend Builder As SqliteCommandBuilder
         Private ReadOnly _connection As OleDbConnection
 
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
@@ -129,13 +130,34 @@ Namespace Global.System.Data.OleDb
             Try
                 Return Inner.Fill(dataSet)
             Finally
+                Release()
                 If wasClosed Then _connection.Close()
             End Try
         End Function
 
+        ''' <summary>
+        ''' Opens and closes a closed connection as Fill does.
+        ''' </summary>
         Public Function Update(ByVal dataSet As DataSet) As Integer
-            Return Inner.Update(dataSet)
+            Dim wasClosed As Boolean = _connection.State = ConnectionState.Closed
+            If wasClosed Then _connection.Open()
+            Try
+                Return Inner.Update(dataSet)
+            Finally
+                Release()
+                If wasClosed Then _connection.Close()
+            End Try
         End Function
+
+        ''' <summary>
+        ''' Drops the statements that the commands keep prepared, so that closing the connection
+        ''' closes the file, as Jet does. Left to the garbage collector, they are finalized on its
+        ''' thread after the connection has closed, which can crash SQLite.
+        ''' </summary>
+        Private Sub Release()
+            If Builder IsNot Nothing Then Builder.RefreshSchema()
+            Inner.SelectCommand.Connection = _connection.Sqlite
+        End Sub
     End Class
 
     Public Class OleDbCommandBuilder
@@ -143,6 +165,7 @@ Namespace Global.System.Data.OleDb
 
         Public Sub New(ByVal adapter As OleDbDataAdapter)
             _inner = New SqliteCommandBuilder(adapter.Inner)
+            adapter.Builder = _inner
         End Sub
     End Class
 
