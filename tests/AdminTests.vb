@@ -117,7 +117,7 @@ Public Class AdminTests
 
     <Test> Public Sub AnotherDatabaseIsUsedAfterAplicarAndKeptByAceptarNotCancelar()
         Dim otra As String = IO.Path.Combine(TestDb.Folder, "otra.mdb")
-        IO.File.Copy(IO.Path.Combine(TestDb.Folder, "bdsmstv.mdb"), otra)
+        IO.File.Copy(New clsConfig().Read("pathbd").Replace("\", "/"), otra)
         Dim f = Abrir()
         f.TabControl1.SelectedTab = f.TabPage3
         Boton(f, f.ToolBarButton1, "Bar")

@@ -9,10 +9,18 @@ Imports Mono.Data.Sqlite
 Public Module TestDb
     Public ReadOnly Folder As String = Path.Combine(Application.StartupPath, "testdata")
 
+    Private numero As Integer
+
     Public Function Fresh() As String
         Directory.CreateDirectory(Folder)
-        Dim file As String = Path.Combine(Folder, "bdsmstv.mdb")
         For Each f In Directory.GetFiles(Folder) : IO.File.Delete(f) : Next
+        ' Each test's database lies in a folder of its own: a thread of an earlier test that still
+        ' writes to the old file would otherwise delete the new file's journal (disk I/O error).
+        Dim bases As String = Path.Combine(Folder, "db")
+        If numero = 0 AndAlso Directory.Exists(bases) Then Directory.Delete(bases, True)
+        numero += 1
+        Dim file As String = Path.Combine(bases, CStr(numero), "bdsmstv.mdb")
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
         Dim schema As String = IO.File.ReadAllText(Path.Combine(Application.StartupPath, "../../../001_smstvadmin/src/db/bdsmstv.sql"))
         Using cn As New SqliteConnection("Data Source=" & file)
             cn.Open()
