@@ -120,44 +120,32 @@ Namespace Global.System.Data.OleDb
             Inner = New SqliteDataAdapter(New SqliteCommand(JetSql.ToSqlite(selectCommandText), selectConnection.Sqlite))
         End Sub
 
-        ''' <summary>
-        ''' Opens a closed connection for the fill, with the checks of OleDbConnection.Open, and
-        ''' closes it again.
-        ''' </summary>
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Dim wasClosed As Boolean = _connection.State = ConnectionState.Closed
-            If wasClosed Then _connection.Open()
-            Try
-                Return Inner.Fill(dataSet)
-            Finally
-                Release()
-                If wasClosed Then _connection.Close()
-            End Try
+            Return Run(Function() Inner.Fill(dataSet))
         End Function
 
-        ''' <summary>
-        ''' Opens and closes a closed connection as Fill does.
-        ''' </summary>
         Public Function Update(ByVal dataSet As DataSet) As Integer
-            Dim wasClosed As Boolean = _connection.State = ConnectionState.Closed
-            If wasClosed Then _connection.Open()
-            Try
-                Return Inner.Update(dataSet)
-            Finally
-                Release()
-                If wasClosed Then _connection.Close()
-            End Try
+            Return Run(Function() Inner.Update(dataSet))
         End Function
 
         ''' <summary>
-        ''' Drops the statements that the commands keep prepared, so that closing the connection
-        ''' closes the file, as Jet does. Left to the garbage collector, they are finalized on its
-        ''' thread after the connection has closed, which can crash SQLite.
+        ''' Runs a fill or update: opens a closed connection for it, with the checks of
+        ''' OleDbConnection.Open, and closes it again. The statements that the commands keep
+        ''' prepared are dropped first, so that closing the connection closes the file, as Jet does.
+        ''' Left to the garbage collector, they are finalized on its thread after the connection has
+        ''' closed, which can crash SQLite.
         ''' </summary>
-        Private Sub Release()
-            If Builder IsNot Nothing Then Builder.RefreshSchema()
-            Inner.SelectCommand.Connection = _connection.Sqlite
-        End Sub
+        Private Function Run(ByVal work As Func(Of Integer)) As Integer
+            Dim wasClosed As Boolean = _connection.State = ConnectionState.Closed
+            If wasClosed Then _connection.Open()
+            Try
+                Return work()
+            Finally
+                If Builder IsNot Nothing Then Builder.RefreshSchema()
+                Inner.SelectCommand.Connection = _connection.Sqlite
+                If wasClosed Then _connection.Close()
+            End Try
+        End Function
     End Class
 
     Public Class OleDbCommandBuilder
